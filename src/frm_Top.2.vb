@@ -332,10 +332,12 @@ Partial Public Class frm_Top
             End While
         End If
         For i = 0 To dgv_CSVFile.RowCount - 1
-            ' The first row read is the project root and gets no sort key. Every other row must
-            ' hold a number in column 1, because CInt of an empty string throws; columns 2 and 3
-            ' may be empty.
-            If i <> 0 Then
+            ' The first row read is the project root and gets the key 0, so it sorts first. Every
+            ' other row must hold a number in column 1, because CInt of an empty string throws;
+            ' columns 2 and 3 may be empty.
+            If i = 0 Then
+                dgv_CSVFile.Item(10, i).Value = 0
+            Else
                 ' The key makes depth outweigh position. Chapters sort below sections, and
                 ' sections below items. So every parent node exists before a child is inserted,
                 ' and siblings arrive in index order, which means each Insert index never passes
