@@ -534,8 +534,8 @@ Partial Public Class frm_Top
     ''' <param name="e">イベント引数</param>
     ''' <remarks></remarks>
     Private Sub tv_Plot_Outline_ItemDrag(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemDragEventArgs)
-        ' The drop handler adds a clone of the node. The original is removed here only when
-        ' DoDragDrop returns Move. DoDragDrop does not return until the drop is finished.
+        ' The drop handler adds a clone of the node and removes the original. Mono can return
+        ' from DoDragDrop before the drop has been handled, so nothing is removed here.
         Try
             'コントロール変数
             Dim itemTree As System.Windows.Forms.TreeView
@@ -546,14 +546,7 @@ Partial Public Class frm_Top
             itemTree.Focus()
 
             '移動でドラッグを開始する
-            Dim dde As System.Windows.Forms.DragDropEffects = _
-                itemTree.DoDragDrop(e.Item, System.Windows.Forms.DragDropEffects.All)
-
-            '結果が移動なら、ドラッグしたノードを削除する
-            If (dde And System.Windows.Forms.DragDropEffects.Move) = System.Windows.Forms.DragDropEffects.Move Then
-                'ドラッグするノードを削除する
-                itemTree.Nodes.Remove(DirectCast(e.Item, System.Windows.Forms.TreeNode))
-            End If
+            itemTree.DoDragDrop(e.Item, System.Windows.Forms.DragDropEffects.All)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "プログラムエラー", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
@@ -688,6 +681,8 @@ Partial Public Class frm_Top
 
                         'ノードに追加
                         node_Target.Nodes.Add(node_Copied)
+                        'ドラッグしたノードを削除する
+                        node_Source.Remove()
                         '追加されたノードを展開
                         node_Target.Expand()
                         'コピーノードを選択
@@ -696,8 +691,7 @@ Partial Public Class frm_Top
                     Else
                         'Level4より上の位置にドロップされた場合
                         Dim R As DialogResult = MessageBox.Show("4階層より深い位置に追加は出来ません", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
-                        ' Setting the effect to None here makes DoDragDrop in the item-drag
-                        ' handler return no Move, so the dragged node is kept where it was.
+                        ' Nothing is added or removed, so the dragged node is kept where it was.
                         e.Effect = DragDropEffects.None
 
                     End If
