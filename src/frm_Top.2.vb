@@ -18,6 +18,10 @@ Partial Public Class frm_Top
 
     End Sub
 
+    ' Set once the form's first Load is done. Mono raises Load again each time ShowInTaskbar
+    ' recreates the window, and that must not load the project a second time.
+    Private bol_FormLoaded As Boolean
+
     Private Sub frm_Top_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim dir_result As DialogResult
@@ -25,6 +29,7 @@ Partial Public Class frm_Top
         Dim dia_result As DialogResult
         Dim str_Title As String
 
+        If bol_FormLoaded AndAlso sender Is Me Then Exit Sub
         Try
             AddHandler Me.tv_Plot_Outline.ItemDrag, AddressOf Me.tv_Plot_Outline_ItemDrag
             AddHandler Me.tv_Plot_Outline.DragOver, AddressOf Me.tv_Plot_Outline_DragOver
@@ -164,6 +169,7 @@ Partial Public Class frm_Top
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(ex.Message, "プログラムエラー", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error, System.Windows.Forms.MessageBoxDefaultButton.Button1)
         End Try
+        bol_FormLoaded = True
     End Sub
 
     Private Sub tv_Outline_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tv_Plot_Outline.AfterSelect
