@@ -456,7 +456,10 @@ Partial Public Class frm_Top
                 menu_Write.Enabled = False
             End If
 
-            tv_Plot_Outline.SelectedNode.Expand()
+            ' After the last node is removed, Mono's tree has no node selected.
+            If tv_Plot_Outline.SelectedNode IsNot Nothing Then
+                tv_Plot_Outline.SelectedNode.Expand()
+            End If
             tv_Plot_Outline.Focus()
 
 
