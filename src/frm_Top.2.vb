@@ -162,7 +162,9 @@ Partial Public Class frm_Top
                     Environment.Exit(0)
                 End If
             Else
-                ' The tree is cleared first because FormLoad only adds nodes.
+                ' The tree is cleared first because FormLoad only adds nodes. The positions are
+                ' written to the grid before that, so scenes added since the last save keep theirs.
+                SaveTreeViewLayout()
                 tv_Plot_Outline.Nodes.Clear()
                 FormLoad()
             End If
@@ -351,10 +353,10 @@ Partial Public Class frm_Top
                 ' 20000 = 21003. This ordering holds only while chapter numbers stay under 1000
                 ' and section numbers under 10.
                 siNum = CInt(dgv_CSVFile.Item(1, i).Value) + 1
-                If dgv_CSVFile.Item(2, i).Value <> "" Then
+                If CStr(dgv_CSVFile.Item(2, i).Value) <> "" Then
                     siNum = siNum + (CInt(dgv_CSVFile.Item(2, i).Value) + 1) * 1000
                 End If
-                If dgv_CSVFile.Item(3, i).Value <> "" Then
+                If CStr(dgv_CSVFile.Item(3, i).Value) <> "" Then
                     siNum = siNum + (CInt(dgv_CSVFile.Item(3, i).Value) + 1) * 10000
                 End If
                 dgv_CSVFile.Item(10, i).Value = siNum
@@ -367,10 +369,10 @@ Partial Public Class frm_Top
         For i = 0 To dgv_CSVFile.RowCount - 1
             If dgv_CSVFile.Item(0, i).Value <> "" Then
                 tv_Plot_Outline.Nodes.Add(dgv_CSVFile.Item(4, i).Value)
-            ElseIf dgv_CSVFile.Item(2, i).Value = "" Then
+            ElseIf CStr(dgv_CSVFile.Item(2, i).Value) = "" Then
                 str_SyouNo = dgv_CSVFile.Item(1, i).Value
                 tv_Plot_Outline.Nodes(0).Nodes.Insert(CInt(str_SyouNo), New TreeNode(dgv_CSVFile.Item(4, i).Value))
-            ElseIf dgv_CSVFile.Item(3, i).Value = "" Then
+            ElseIf CStr(dgv_CSVFile.Item(3, i).Value) = "" Then
                 str_SyouNo = dgv_CSVFile.Item(1, i).Value
                 str_SetsuNo = dgv_CSVFile.Item(2, i).Value
 
