@@ -31,6 +31,11 @@ Partial Public Class frm_Top
 
         If bol_FormLoaded AndAlso sender Is Me Then Exit Sub
         Try
+            ' frm_Top_Load runs again from the folder button and its own retries, so each handler
+            ' is removed before it is added and stays registered once.
+            RemoveHandler Me.tv_Plot_Outline.ItemDrag, AddressOf Me.tv_Plot_Outline_ItemDrag
+            RemoveHandler Me.tv_Plot_Outline.DragOver, AddressOf Me.tv_Plot_Outline_DragOver
+            RemoveHandler Me.tv_Plot_Outline.DragDrop, AddressOf Me.tv_Plot_Outline_DragDrop
             AddHandler Me.tv_Plot_Outline.ItemDrag, AddressOf Me.tv_Plot_Outline_ItemDrag
             AddHandler Me.tv_Plot_Outline.DragOver, AddressOf Me.tv_Plot_Outline_DragOver
             AddHandler Me.tv_Plot_Outline.DragDrop, AddressOf Me.tv_Plot_Outline_DragDrop

@@ -125,6 +125,18 @@ Public Class PlotTests
     End Sub
 
     <Fact>
+    Public Sub DraggingAfterTheFolderDialogWasCancelledMovesTheSceneOnce()
+        Dim form As frm_Top = Open(NewFolder())
+        Using New Answers(DialogResult.Cancel)
+            Invoke(form, "btn_Setting_Directory_Click", form.btn_Setting_Directory, EventArgs.Empty)
+        End Using
+
+        Drag(form, Node(form, "出会い"), Node(form, "第二章"))
+
+        Assert.Equal("テスト物語(第一章,第二章(別れ,出会い))", Outline(form.tv_Plot_Outline.Nodes))
+    End Sub
+
+    <Fact>
     Public Sub DroppingASubtreeDeeperThanFourLevelsLeavesTheTree()
         Dim form As frm_Top = Open(NewFolder())
 
@@ -389,13 +401,13 @@ Public Class PlotTests
         Return form.list_Idea_Idea.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray()
     End Function
 
-    ''' <summary>Drags one node over another and drops it there, through the tree's own handlers.</summary>
+    ''' <summary>Drags one node over another and drops it there, through the tree's own events.</summary>
     Private Shared Sub Drag(form As frm_Top, source As TreeNode, target As TreeNode)
         Pick(form, source.Text)
         Dim onto As Point = form.tv_Plot_Outline.PointToScreen(target.Bounds.Location + New Size(10, 3))
         Dim e As New DragEventArgs(New DataObject(source), 0, onto.X, onto.Y, DragDropEffects.All, DragDropEffects.Move)
-        Invoke(form, "tv_Plot_Outline_DragOver", form.tv_Plot_Outline, e)
-        Invoke(form, "tv_Plot_Outline_DragDrop", form.tv_Plot_Outline, e)
+        Invoke(form.tv_Plot_Outline, "OnDragOver", e)
+        Invoke(form.tv_Plot_Outline, "OnDragDrop", e)
     End Sub
 
 End Class
