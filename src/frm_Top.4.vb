@@ -514,9 +514,10 @@ Partial Public Class frm_Top
     Private Sub menu_Task_Click(sender As Object, e As EventArgs) Handles menu_Task.Click
         Try
             ' Hides the taskbar button whether or not the tray setting is on. Form_Active brings
-            ' it back.
-            Me.WindowState = FormWindowState.Minimized
+            ' it back. The button goes first: under Mono, changing it recreates the window in the
+            ' normal state, which would undo an earlier minimize.
             Me.ShowInTaskbar = False
+            Me.WindowState = FormWindowState.Minimized
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "プログラムエラー", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)

@@ -309,6 +309,18 @@ Public Class PlotTests
     Public Sub TrayHidesTheTaskbarButtonWithoutReloadingAndRestores()
         Dim form As frm_Top = Open(NewFolder())
         Dim rows As Integer = form.dgv_CSVFile.RowCount
+        ' Without a window manager nothing iconifies the window, and Mono reports it Normal.
+        form.chk_Setting_MinTask.Checked = False
+        form.WindowState = FormWindowState.Minimized
+        Dim reported As Boolean
+        For i As Integer = 1 To 40
+            Application.DoEvents()
+            reported = form.WindowState = FormWindowState.Minimized
+            If reported Then Exit For
+            Threading.Thread.Sleep(25)
+        Next
+        form.WindowState = FormWindowState.Normal
+        form.chk_Setting_MinTask.Checked = True
 
         Using answers As New Answers()
             Click(form, "menu_Task_Click")
@@ -316,6 +328,10 @@ Public Class PlotTests
             Assert.Empty(answers.Captions)
         End Using
         Assert.Equal(rows, form.dgv_CSVFile.RowCount)
+        If reported Then
+            Assert.Equal(FormWindowState.Minimized, form.WindowState)
+            Assert.False(form.ShowInTaskbar)
+        End If
 
         Invoke(form, "Form_Active")
         Application.DoEvents()
