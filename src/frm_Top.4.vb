@@ -90,6 +90,8 @@ Partial Public Class frm_Top
         Try
             i_Cnt = 0
 
+            ' Mono validates the box on close even when no scene was ever selected.
+            If tv_Plot_Outline.SelectedNode Is Nothing Then Return
             If txt_Plot_Title.Text = "" Then
                 ' Cancelling keeps focus in the title box until a title is entered.
                 e.Cancel = True

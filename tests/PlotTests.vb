@@ -220,7 +220,6 @@ Public Class PlotTests
     <Fact>
     Public Sub ExitAsksWhetherToSaveAndCancelKeepsTheWindow()
         Dim form As frm_Top = Open(NewFolder())
-        Pick(form, "第一章")
 
         Using answers As New Answers(DialogResult.Cancel, DialogResult.No, DialogResult.No)
             form.Close()
