@@ -9,6 +9,7 @@ Public Class frm_WriteMode
             My.Settings.int_ListResume = Me.list_Outline.SelectedIndex
             My.Settings.Save()
 
+            Me.DialogResult = DialogResult.OK
             Me.Close()
 
             frm_Top.Show()
@@ -24,6 +25,8 @@ Public Class frm_WriteMode
 
         Try
 
+            ' Mono keeps the DialogResult of the last close, and WndProc reads it.
+            Me.DialogResult = DialogResult.None
             ' Cleared first so that a reload does not append the outline a second time.
             Me.list_Outline.Items.Clear()
 
@@ -51,10 +54,13 @@ Public Class frm_WriteMode
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         ' Swallows SC_CLOSE from the system menu, so the title-bar close button and Alt+F4 do
         ' nothing. The low four bits of WParam are masked off before comparing. Only the plot-mode
-        ' button leaves this window, which saves the position and shows frm_Top again.
+        ' button leaves this window, which saves the position and shows frm_Top again. Mono's
+        ' close from the window manager also sends WM_CLOSE, so that is swallowed too until
+        ' btn_PlotMode_Click sets DialogResult.
         If m.Msg = 274 Then  ' WM_SYSCOMMAND
             If (m.WParam.ToInt64() And &HFFF0) = &HF060 Then Return  ' SC_CLOSE
         End If
+        If m.Msg = &H10 AndAlso Me.DialogResult = DialogResult.None Then Return  ' WM_CLOSE
         MyBase.WndProc(m)
     End Sub
 

@@ -251,16 +251,22 @@ Public Class PlotTests
         Assert.True(form.Visible)
 
         Dim resumed As Integer = -1
+        Dim keptOpen As Boolean
         Using New Answers(Sub(dialog As frm_WriteMode)
                               resumed = dialog.list_Outline.SelectedIndex
                               dialog.list_Outline.SelectedIndex = 1
                               shown = dialog.txt_WriteMode.Text
+                              Invoke(dialog, "WndProc", Message.Create(dialog.Handle, &H10, IntPtr.Zero, IntPtr.Zero))
+                              Application.DoEvents()
+                              keptOpen = dialog.Visible
                               Click(dialog, "btn_PlotMode_Click")
                           End Sub)
             Click(form, "menu_Write_Click")
         End Using
         Assert.Equal(3, resumed)
         Assert.Contains("【伏線メモ】" & vbCrLf & "鍵の秘密", shown)
+        Assert.True(keptOpen)
+        Assert.True(form.Visible)
     End Sub
 
     <Fact>
