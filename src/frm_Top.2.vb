@@ -151,8 +151,13 @@ Partial Public Class frm_Top
                     Environment.Exit(0)
                 Else
                     ' Cancelling a browse started from the button keeps the current project; the
-                    ' flag makes FormLoad rebuild from the grid.
-                    Pbol_SanshoFlg = True
+                    ' flag makes FormLoad rebuild from the grid. A creation left without a title has
+                    ' already cleared the grid, so then the kept folder is read again from its files.
+                    Pbol_SanshoFlg = dgv_CSVFile.RowCount > 0
+                    If Not Pbol_SanshoFlg Then
+                        str_filepass = ""
+                        FormLoad()
+                    End If
                 End If
             Else
                 FormLoad()
@@ -328,83 +333,86 @@ Partial Public Class frm_Top
         'フィールドに前後のスペースの設定
         TextFieldParser.TrimWhiteSpace = True
 
-        'CSVデータをテンプレートに読み込み
-        If Pbol_SanshoFlg = False Then
-            While Not TextFieldParser.EndOfData
-                Line = TextFieldParser.ReadFields
+        Try
+            'CSVデータをテンプレートに読み込み
+            If Pbol_SanshoFlg = False Then
+                While Not TextFieldParser.EndOfData
+                    Line = TextFieldParser.ReadFields
 
-                For i = 0 To Line.Count - 1
-                    If i = 5 Then
-                        ' Details are saved on one CSV line with each line break written as "\|".
-                        ' This turns them back into line breaks, and only field 5 is decoded.
-                        Line(i) = Line(i).Replace("\|", System.Environment.NewLine)
+                    For i = 0 To Line.Count - 1
+                        If i = 5 Then
+                            ' Details are saved on one CSV line with each line break written as "\|".
+                            ' This turns them back into line breaks, and only field 5 is decoded.
+                            Line(i) = Line(i).Replace("\|", System.Environment.NewLine)
+                        End If
+                    Next i
+
+                    dgv_CSVFile.Rows.Add(Line)
+                End While
+            End If
+            For i = 0 To dgv_CSVFile.RowCount - 1
+                ' The first row read is the project root and gets the key 0, so it sorts first. Every
+                ' other row must hold a number in column 1, because CInt of an empty string throws;
+                ' columns 2 and 3 may be empty.
+                If i = 0 Then
+                    dgv_CSVFile.Item(10, i).Value = 0
+                Else
+                    ' The key makes depth outweigh position. Chapters sort below sections, and
+                    ' sections below items. So every parent node exists before a child is inserted,
+                    ' and siblings arrive in index order, which means each Insert index never passes
+                    ' the current child count. Example: chapter 2, section 0, item 1 gives 3 + 1000 +
+                    ' 20000 = 21003. This ordering holds only while chapter numbers stay under 1000
+                    ' and section numbers under 10.
+                    siNum = CInt(dgv_CSVFile.Item(1, i).Value) + 1
+                    If CStr(dgv_CSVFile.Item(2, i).Value) <> "" Then
+                        siNum = siNum + (CInt(dgv_CSVFile.Item(2, i).Value) + 1) * 1000
                     End If
-                Next i
-
-                dgv_CSVFile.Rows.Add(Line)
-            End While
-        End If
-        For i = 0 To dgv_CSVFile.RowCount - 1
-            ' The first row read is the project root and gets the key 0, so it sorts first. Every
-            ' other row must hold a number in column 1, because CInt of an empty string throws;
-            ' columns 2 and 3 may be empty.
-            If i = 0 Then
-                dgv_CSVFile.Item(10, i).Value = 0
-            Else
-                ' The key makes depth outweigh position. Chapters sort below sections, and
-                ' sections below items. So every parent node exists before a child is inserted,
-                ' and siblings arrive in index order, which means each Insert index never passes
-                ' the current child count. Example: chapter 2, section 0, item 1 gives 3 + 1000 +
-                ' 20000 = 21003. This ordering holds only while chapter numbers stay under 1000
-                ' and section numbers under 10.
-                siNum = CInt(dgv_CSVFile.Item(1, i).Value) + 1
-                If CStr(dgv_CSVFile.Item(2, i).Value) <> "" Then
-                    siNum = siNum + (CInt(dgv_CSVFile.Item(2, i).Value) + 1) * 1000
+                    If CStr(dgv_CSVFile.Item(3, i).Value) <> "" Then
+                        siNum = siNum + (CInt(dgv_CSVFile.Item(3, i).Value) + 1) * 10000
+                    End If
+                    dgv_CSVFile.Item(10, i).Value = siNum
                 End If
-                If CStr(dgv_CSVFile.Item(3, i).Value) <> "" Then
-                    siNum = siNum + (CInt(dgv_CSVFile.Item(3, i).Value) + 1) * 10000
+            Next i
+
+            dgv_CSVFile.Sort(dgv_SyouSetsuKouSort, System.ComponentModel.ListSortDirection.Ascending)
+
+            'リストボックスにデータセット
+            For i = 0 To dgv_CSVFile.RowCount - 1
+                If dgv_CSVFile.Item(0, i).Value <> "" Then
+                    tv_Plot_Outline.Nodes.Add(dgv_CSVFile.Item(4, i).Value)
+                ElseIf CStr(dgv_CSVFile.Item(2, i).Value) = "" Then
+                    str_SyouNo = dgv_CSVFile.Item(1, i).Value
+                    tv_Plot_Outline.Nodes(0).Nodes.Insert(CInt(str_SyouNo), New TreeNode(dgv_CSVFile.Item(4, i).Value))
+                ElseIf CStr(dgv_CSVFile.Item(3, i).Value) = "" Then
+                    str_SyouNo = dgv_CSVFile.Item(1, i).Value
+                    str_SetsuNo = dgv_CSVFile.Item(2, i).Value
+
+                    tv_Plot_Outline.Nodes(0).Nodes(CInt(str_SyouNo)).Nodes.Insert(CInt(str_SetsuNo), dgv_CSVFile.Item(4, i).Value)
+                Else
+                    str_SyouNo = dgv_CSVFile.Item(1, i).Value
+                    str_SetsuNo = dgv_CSVFile.Item(2, i).Value
+                    str_KouNo = dgv_CSVFile.Item(3, i).Value
+
+                    tv_Plot_Outline.Nodes(0).Nodes(CInt(str_SyouNo)).Nodes(CInt(str_SetsuNo)).Nodes.Insert(CInt(str_KouNo), dgv_CSVFile.Item(4, i).Value)
                 End If
-                dgv_CSVFile.Item(10, i).Value = siNum
-            End If
-        Next i
+            Next i
 
-        dgv_CSVFile.Sort(dgv_SyouSetsuKouSort, System.ComponentModel.ListSortDirection.Ascending)
-
-        'リストボックスにデータセット
-        For i = 0 To dgv_CSVFile.RowCount - 1
-            If dgv_CSVFile.Item(0, i).Value <> "" Then
-                tv_Plot_Outline.Nodes.Add(dgv_CSVFile.Item(4, i).Value)
-            ElseIf CStr(dgv_CSVFile.Item(2, i).Value) = "" Then
-                str_SyouNo = dgv_CSVFile.Item(1, i).Value
-                tv_Plot_Outline.Nodes(0).Nodes.Insert(CInt(str_SyouNo), New TreeNode(dgv_CSVFile.Item(4, i).Value))
-            ElseIf CStr(dgv_CSVFile.Item(3, i).Value) = "" Then
-                str_SyouNo = dgv_CSVFile.Item(1, i).Value
-                str_SetsuNo = dgv_CSVFile.Item(2, i).Value
-
-                tv_Plot_Outline.Nodes(0).Nodes(CInt(str_SyouNo)).Nodes.Insert(CInt(str_SetsuNo), dgv_CSVFile.Item(4, i).Value)
+            ' A count of 1 means only the root exists, so the root is selected to start editing.
+            If dgv_CSVFile.RowCount > 1 Then
+                menu_Write.Enabled = True
             Else
-                str_SyouNo = dgv_CSVFile.Item(1, i).Value
-                str_SetsuNo = dgv_CSVFile.Item(2, i).Value
-                str_KouNo = dgv_CSVFile.Item(3, i).Value
-
-                tv_Plot_Outline.Nodes(0).Nodes(CInt(str_SyouNo)).Nodes(CInt(str_SetsuNo)).Nodes.Insert(CInt(str_KouNo), dgv_CSVFile.Item(4, i).Value)
+                menu_Write.Enabled = False
+                tv_Plot_Outline.SelectedNode = tv_Plot_Outline.Nodes(0)
+                tv_Plot_Outline.Focus()
             End If
-        Next i
 
-        ' A count of 1 means only the root exists, so the root is selected to start editing.
-        If dgv_CSVFile.RowCount > 1 Then
-            menu_Write.Enabled = True
-        Else
-            menu_Write.Enabled = False
-            tv_Plot_Outline.SelectedNode = tv_Plot_Outline.Nodes(0)
-            tv_Plot_Outline.Focus()
-        End If
+            If chk_Setting_Count.Checked = True Then
+                gb_Plot_Fukusen.Text = Plot_FukusenCount(FukusenKaishuCount())
+            End If
 
-        If chk_Setting_Count.Checked = True Then
-            gb_Plot_Fukusen.Text = Plot_FukusenCount(FukusenKaishuCount())
-        End If
-
-        TextFieldParser.Close()
+        Finally
+            TextFieldParser.Close()
+        End Try
 
         ' The tray icon, the path box and the saved folder are updated only after a load that did
         ' not throw, so a failed load leaves the old folder in settings.
@@ -455,20 +463,23 @@ Partial Public Class frm_Top
         'フィールドに前後のスペースの設定
         TextFieldParser.TrimWhiteSpace = True
 
-        'CSVデータをテンプレートに読み込み
-        While Not TextFieldParser.EndOfData
-            Line = TextFieldParser.ReadFields
-            For i = 0 To Line.Count - 1
-                If i = 1 Then
-                    Line(i) = Line(i).Replace("\|", System.Environment.NewLine)
-                End If
-            Next i
-            ' Field 0 becomes the item text, and field 1 becomes the detail subitem that
-            ' btn_Idea_Edit_Click reads.
-            list_Idea_Idea.Items.Add(New ListViewItem(Line))
-        End While
+        Try
+            'CSVデータをテンプレートに読み込み
+            While Not TextFieldParser.EndOfData
+                Line = TextFieldParser.ReadFields
+                For i = 0 To Line.Count - 1
+                    If i = 1 Then
+                        Line(i) = Line(i).Replace("\|", System.Environment.NewLine)
+                    End If
+                Next i
+                ' Field 0 becomes the item text, and field 1 becomes the detail subitem that
+                ' btn_Idea_Edit_Click reads.
+                list_Idea_Idea.Items.Add(New ListViewItem(Line))
+            End While
 
-        TextFieldParser.Close()
+        Finally
+            TextFieldParser.Close()
+        End Try
 
     End Sub
 

@@ -537,8 +537,8 @@ Partial Public Class frm_Top
     ''' <param name="e">イベント引数</param>
     ''' <remarks></remarks>
     Private Sub tv_Plot_Outline_ItemDrag(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemDragEventArgs)
-        ' The drop handler adds a clone of the node and removes the original. Mono can return
-        ' from DoDragDrop before the drop has been handled, so nothing is removed here.
+        ' The drop handler adds a clone of the node and, for a move, removes the original. Mono
+        ' can return from DoDragDrop before the drop has been handled, so nothing is removed here.
         Try
             'コントロール変数
             Dim itemTree As System.Windows.Forms.TreeView
@@ -571,12 +571,16 @@ Partial Public Class frm_Top
             'ドラッグされているデータ形式を調べ、
             'ドラッグされているのがTreeNodeならば、移動可とする
             If e.Data.GetDataPresent(GetType(System.Windows.Forms.TreeNode)) Then
-                If (e.AllowedEffect And System.Windows.Forms.DragDropEffects.Move) = _
+                If (e.KeyState And 8) = 8 And (e.AllowedEffect And System.Windows.Forms.DragDropEffects.Copy) = _
+                    System.Windows.Forms.DragDropEffects.Copy Then
+                    ' With Ctrl held the drop copies the node, so the drop handler keeps the original.
+                    e.Effect = System.Windows.Forms.DragDropEffects.Copy
+                ElseIf (e.AllowedEffect And System.Windows.Forms.DragDropEffects.Move) = _
                     System.Windows.Forms.DragDropEffects.Move Then
                     '移動可
                     e.Effect = System.Windows.Forms.DragDropEffects.Move
                 Else
-                    '移動以外は不可
+                    'コピー・移動以外は不可
                     e.Effect = System.Windows.Forms.DragDropEffects.None
                 End If
             Else
@@ -685,7 +689,7 @@ Partial Public Class frm_Top
                         'ノードに追加
                         node_Target.Nodes.Add(node_Copied)
                         'ドラッグしたノードを削除する
-                        node_Source.Remove()
+                        If e.Effect = System.Windows.Forms.DragDropEffects.Move Then node_Source.Remove()
                         '追加されたノードを展開
                         node_Target.Expand()
                         'コピーノードを選択

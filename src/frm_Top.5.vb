@@ -57,11 +57,11 @@ Partial Public Class frm_Top
 
     ''' <summary>
     ''' Val reads the leading number of each cell and gives 0 for non-numeric text. The sign of the
-    ''' difference orders the rows, so "12" vs "3" gives 9 and "12" sorts after "3", not before it
-    ''' as in a text sort.
+    ''' difference orders the rows, so "12" vs "3" gives 1 and "12" sorts after "3", not before it
+    ''' as in a text sort, and "0.2" vs "0.4" gives -1.
     ''' </summary>
     Private Sub dgv_CSVFile_SortCompare(sender As Object, e As DataGridViewSortCompareEventArgs) Handles dgv_CSVFile.SortCompare
-        e.SortResult = CInt(Val(e.CellValue1) - Val(e.CellValue2))
+        e.SortResult = Math.Sign(Val(e.CellValue1) - Val(e.CellValue2))
         ' Without this, the grid ignores SortResult and falls back to its own comparison.
         e.Handled = True
     End Sub

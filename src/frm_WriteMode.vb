@@ -33,8 +33,9 @@ Public Class frm_WriteMode
             Call ListPreview()
 
             ' The saved index is checked against every node below the first root at any depth. An
-            ' index at or past that count falls back to the first entry.
-            If My.Settings.int_ListResume >= GetAllNodes(frm_Top.tv_Plot_Outline.Nodes(0).Nodes).Count Then
+            ' index at or past that count, or -1 when nothing was selected, falls back to the first
+            ' entry.
+            If My.Settings.int_ListResume < 0 Or My.Settings.int_ListResume >= GetAllNodes(frm_Top.tv_Plot_Outline.Nodes(0).Nodes).Count Then
 
                 Me.list_Outline.SetSelected(0, True)
 

@@ -152,38 +152,39 @@ Module mdl_CodeChange
 			If bytCode(i) = &H1B Then
 				' An escape needs two bytes after the ESC; a shorter tail is not scored.
 				If i <= UBound(bytCode) - 2 Then
-					' With fixFlag set, the first ESC ( or ESC $ in the sample returns JUDGEFIX.
-					If bytCode(i + 1) = &H28 And bytCode(i + 1) <= &H42 Then
+					' With fixFlag set, the first ESC ( B, J or I, or ESC $ @, B or D in the sample
+					' returns JUDGEFIX.
+					If bytCode(i + 1) = &H28 And bytCode(i + 2) = &H42 Then
 						JisDetail = JISMODE.asci
 						intError = intError + 3 * Multi_ByteWeight
 						i = i + 2
 						If fixFlag = True Then Return JUDGEFIX
 					End If
-					If bytCode(i + 1) = &H28 And bytCode(i + 1) <= &H4A Then
+					If bytCode(i + 1) = &H28 And bytCode(i + 2) = &H4A Then
 						JisDetail = JISMODE.roma
 						intError = intError + 3 * Multi_ByteWeight
 						i = i + 2
 						If fixFlag = True Then Return JUDGEFIX
 					End If
-					If bytCode(i + 1) = &H28 And bytCode(i + 1) <= &H49 Then
+					If bytCode(i + 1) = &H28 And bytCode(i + 2) = &H49 Then
 						JisDetail = JISMODE.kana
 						intError = intError + 3 * Multi_ByteWeight
 						i = i + 2
 						If fixFlag = True Then Return JUDGEFIX
 					End If
-					If bytCode(i + 1) = &H24 And bytCode(i + 1) <= &H40 Then
+					If bytCode(i + 1) = &H24 And bytCode(i + 2) = &H40 Then
 						JisDetail = JISMODE.kanO
 						intError = intError + 3 * Multi_ByteWeight
 						i = i + 2
 						If fixFlag = True Then Return JUDGEFIX
 					End If
-					If bytCode(i + 1) = &H24 And bytCode(i + 1) <= &H42 Then
+					If bytCode(i + 1) = &H24 And bytCode(i + 2) = &H42 Then
 						JisDetail = JISMODE.kanN
 						intError = intError + 3 * Multi_ByteWeight
 						i = i + 2
 						If fixFlag = True Then Return JUDGEFIX
 					End If
-					If bytCode(i + 1) = &H24 And bytCode(i + 1) <= &H44 Then
+					If bytCode(i + 1) = &H24 And bytCode(i + 2) = &H44 Then
 						JisDetail = JISMODE.kanH
 						intError = intError + 3 * Multi_ByteWeight
 						i = i + 2
@@ -269,6 +270,7 @@ Module mdl_CodeChange
 		Dim intError As Long
 		Dim judgeResult As Integer
 		Dim JudgeSize As Long = JUDGESIZEMAX - 1
+		Dim Zero_Flag As Boolean
 
 		If JudgeSize > UBound(bytCode) Then JudgeSize = UBound(bytCode)
 		For i = 0 To JudgeSize
@@ -280,6 +282,7 @@ Module mdl_CodeChange
 			If i <= UBound(bytCode) - 1 Then
 				If bytCode(i + 1) = 0 Then
 					intError = intError + 2 * Multi_ByteWeight
+					Zero_Flag = True
 				ElseIf bytCode(i + 1) >= &H1 And bytCode(i + 1) <= &H33 Then
 					intError = intError + 2 * Multi_ByteWeight
 				ElseIf bytCode(i + 1) >= &H34 And bytCode(i + 1) <= &H4D Then
@@ -304,6 +307,10 @@ Module mdl_CodeChange
 				i = i + 1
 			End If
 		Next i
+		' Plain ASCII text, such as lowercase words, passes every pair above. A sample with no zero
+		' high byte holds no ASCII character in UTF-16, not even a comma or a line end, so it is
+		' not taken for UTF-16.
+		If Not Zero_Flag Then Return 0
 		judgeResult = (intError * 100) / ((JudgeSize + 1) * 2)
 		Return judgeResult
 	End Function

@@ -10,14 +10,15 @@ Public Class FileTests
     <InlineData("iso-2022-jp")>
     <InlineData("utf-16")>
     <InlineData("utf-7")>
-    Public Sub PlotInAnotherEncodingIsRewrittenAsUtf8(name As String)
+    <InlineData("us-ascii", "a quiet start,the rain" & vbLf & "the end" & vbLf)>
+    Public Sub PlotInAnotherEncodingIsRewrittenAsUtf8(name As String, Optional text As String = PlotCsv)
         Dim file As String = IO.Path.Combine(NewFolder(), "Plot.csv")
         Dim source As Encoding = Encoding.GetEncoding(name)
-        IO.File.WriteAllBytes(file, source.GetPreamble().Concat(source.GetBytes(PlotCsv)).ToArray())
+        IO.File.WriteAllBytes(file, source.GetPreamble().Concat(source.GetBytes(text)).ToArray())
 
         P_MojiCodeChange(file)
 
-        Assert.Equal(PlotCsv, IO.File.ReadAllText(file, New UTF8Encoding(False, True)))
+        Assert.Equal(text, IO.File.ReadAllText(file, New UTF8Encoding(False, True)))
     End Sub
 
     <Fact>

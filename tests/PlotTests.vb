@@ -116,12 +116,14 @@ Public Class PlotTests
     End Sub
 
     <Fact>
-    Public Sub DraggingASceneOntoAnotherChapterMovesIt()
+    Public Sub DraggingASceneOntoAnotherChapterMovesItAndWithCtrlCopiesItBeside()
         Dim form As frm_Top = Open(NewFolder())
 
         Drag(form, Node(form, "出会い"), Node(form, "第二章"))
-
         Assert.Equal("テスト物語(第一章,第二章(別れ,出会い))", Outline(form.tv_Plot_Outline.Nodes))
+
+        Drag(form, Node(form, "別れ"), Node(form, "第一章"), keys:=8)
+        Assert.Equal("テスト物語(第一章,第二章(別れ,出会い),別れ)", Outline(form.tv_Plot_Outline.Nodes))
     End Sub
 
     <Fact>
@@ -422,11 +424,11 @@ Public Class PlotTests
         Return form.list_Idea_Idea.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray()
     End Function
 
-    ''' <summary>Drags one node over another and drops it there, through the tree's own events.</summary>
-    Private Shared Sub Drag(form As frm_Top, source As TreeNode, target As TreeNode)
+    ''' <summary>Drags one node over another and drops it there, through the tree's own events; keys 8 is Ctrl.</summary>
+    Private Shared Sub Drag(form As frm_Top, source As TreeNode, target As TreeNode, Optional keys As Integer = 0)
         Pick(form, source.Text)
         Dim onto As Point = form.tv_Plot_Outline.PointToScreen(target.Bounds.Location + New Size(10, 3))
-        Dim e As New DragEventArgs(New DataObject(source), 0, onto.X, onto.Y, DragDropEffects.All, DragDropEffects.Move)
+        Dim e As New DragEventArgs(New DataObject(source), keys, onto.X, onto.Y, DragDropEffects.All, DragDropEffects.Move)
         Invoke(form.tv_Plot_Outline, "OnDragOver", e)
         Invoke(form.tv_Plot_Outline, "OnDragDrop", e)
     End Sub
