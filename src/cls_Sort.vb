@@ -17,7 +17,7 @@ Public Class cls_Sort
         Dim my_x As DataGridViewRow = CType(x, DataGridViewRow)
         Dim my_y As DataGridViewRow = CType(y, DataGridViewRow)
         ' Cells 1 to 3 are compared as text, each only breaking ties of the previous one.
-        For i As Integer = 1 To 3
+        For i As Integer = Pstrc_Plotrows.int_Shou To Pstrc_Plotrows.int_Kou
             t = comparer.Compare(CStr(my_x.Cells(i).Value), CStr(my_y.Cells(i).Value))
             If t <> 0 Then Exit For
         Next

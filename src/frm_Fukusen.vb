@@ -13,8 +13,8 @@ Public Class frm_Fukusen
             ' Column 6 True marks a row that sets up foreshadowing, and its column 4 title becomes
             ' a list item. Row 0 is skipped here.
             For row As Integer = 1 To frm_Top.dgv_CSVFile.RowCount - 1 Step 1
-                If frm_Top.dgv_CSVFile.Item(6, row).Value = True Then
-                    list_Fukusen.Items.Add(frm_Top.dgv_CSVFile.Item(4, row).Value)
+                If frm_Top.dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_Tateru, row).Value = True Then
+                    list_Fukusen.Items.Add(frm_Top.dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, row).Value)
                 End If
 
             Next row
@@ -22,8 +22,8 @@ Public Class frm_Fukusen
             ' Column 9 holds the title a scene resolves, so this leaves only open items. IndexOf
             ' removes just the first match, so a title listed twice still appears once.
             For row As Integer = 1 To frm_Top.dgv_CSVFile.RowCount - 1 Step 1
-                If frm_Top.dgv_CSVFile.Item(9, row).Value <> "" Then
-                    Dim n As Integer = list_Fukusen.Items.IndexOf(frm_Top.dgv_CSVFile.Item(9, row).Value)
+                If frm_Top.dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_KaishuTitle, row).Value <> "" Then
+                    Dim n As Integer = list_Fukusen.Items.IndexOf(frm_Top.dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_KaishuTitle, row).Value)
                     If n <> -1 Then
                         list_Fukusen.Items.RemoveAt(n)
                     End If
@@ -49,10 +49,10 @@ Public Class frm_Fukusen
         Try
             For row As Integer = 0 To frm_Top.dgv_CSVFile.RowCount - 1 Step 1
                 ' If several rows share the title, the last one's detail and memo are shown.
-                If frm_Top.dgv_CSVFile.Item(4, row).Value = list_Fukusen.SelectedItem Then
+                If frm_Top.dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, row).Value = list_Fukusen.SelectedItem Then
                     txt_Title.Text = list_Fukusen.SelectedItem
-                    txt_Detail.Text = frm_Top.dgv_CSVFile.Item(5, row).Value
-                    txt_Memo.Text = frm_Top.dgv_CSVFile.Item(8, row).Value
+                    txt_Detail.Text = frm_Top.dgv_CSVFile.Item(Pstrc_Plotrows.int_Detail, row).Value
+                    txt_Memo.Text = frm_Top.dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_Memo, row).Value
                     btn_OK.Enabled = True
                 End If
             Next row
@@ -80,8 +80,8 @@ Public Class frm_Fukusen
             For row As Integer = 0 To frm_Top.dgv_CSVFile.RowCount - 1 Step 1
                 ' With no node selected, this throws, the error is shown, and the dialog stays
                 ' open.
-                If frm_Top.dgv_CSVFile.Item(4, row).Value = frm_Top.tv_Plot_Outline.SelectedNode.Text Then
-                    frm_Top.dgv_CSVFile.Item(9, row).Value = txt_Title.Text
+                If frm_Top.dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, row).Value = frm_Top.tv_Plot_Outline.SelectedNode.Text Then
+                    frm_Top.dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_KaishuTitle, row).Value = txt_Title.Text
                 End If
             Next row
             Close()

@@ -179,8 +179,8 @@ Partial Public Class frm_Top
             If inp_Result <> "" Then
                 lbl_Plot_FukusenTateru.Text = inp_Result
                 For i = 0 To dgv_CSVFile.RowCount - 1
-                    If dgv_CSVFile.Item(4, i).Value = tv_Plot_Outline.SelectedNode.Text Then
-                        dgv_CSVFile.Item(8, i).Value = inp_Result
+                    If dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, i).Value = tv_Plot_Outline.SelectedNode.Text Then
+                        dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_Memo, i).Value = inp_Result
                     End If
                 Next
                 If chk_Setting_Count.Checked Then
@@ -204,20 +204,20 @@ Partial Public Class frm_Top
             ' keeps the last non-empty title in the grid and the tree.
             If txt_Plot_Title.Text <> "" Then
                 For i = 0 To dgv_CSVFile.RowCount - 1
-                    If dgv_CSVFile.Item(4, i).Value = tv_Plot_Outline.SelectedNode.Text Then
+                    If dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, i).Value = tv_Plot_Outline.SelectedNode.Text Then
                         If gb_Plot_Fukusen.Enabled Then
                             ' While the foreshadowing group is enabled, only rows with an empty
                             ' column 0 are renamed. Otherwise any row with the old title is
                             ' renamed.
-                            If dgv_CSVFile.Item(0, i).Value = "" Then
-                                dgv_CSVFile.Item(4, i).Value = txt_Plot_Title.Text
+                            If dgv_CSVFile.Item(Pstrc_Plotrows.int_ProjectName, i).Value = "" Then
+                                dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, i).Value = txt_Plot_Title.Text
                                 ' Once the node text changes, later rows that still hold the old
                                 ' title no longer match. At most the first matching row is renamed
                                 ' per keystroke.
                                 tv_Plot_Outline.SelectedNode.Text = txt_Plot_Title.Text
                             End If
                         Else
-                            dgv_CSVFile.Item(4, i).Value = txt_Plot_Title.Text
+                            dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, i).Value = txt_Plot_Title.Text
                             tv_Plot_Outline.SelectedNode.Text = txt_Plot_Title.Text
                         End If
                     End If
@@ -237,9 +237,9 @@ Partial Public Class frm_Top
             ' character count below still updates.
             If txt_Plot_Detail.Text <> "" Then
                 For i = 0 To dgv_CSVFile.RowCount - 1
-                    If dgv_CSVFile.Item(4, i).Value = tv_Plot_Outline.SelectedNode.Text Then
-                        If dgv_CSVFile.Item(0, i).Value = "" Then
-                            dgv_CSVFile.Item(5, i).Value = txt_Plot_Detail.Text
+                    If dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, i).Value = tv_Plot_Outline.SelectedNode.Text Then
+                        If dgv_CSVFile.Item(Pstrc_Plotrows.int_ProjectName, i).Value = "" Then
+                            dgv_CSVFile.Item(Pstrc_Plotrows.int_Detail, i).Value = txt_Plot_Detail.Text
                         End If
                     End If
                 Next
@@ -281,10 +281,10 @@ Partial Public Class frm_Top
                     chk_Plot_Setup.Checked = False
                 Else
                     For i = 0 To dgv_CSVFile.RowCount - 1
-                        If dgv_CSVFile.Item(4, i).Value = tv_Plot_Outline.SelectedNode.Text Then
-                            If dgv_CSVFile.Item(0, i).Value = "" Then
+                        If dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, i).Value = tv_Plot_Outline.SelectedNode.Text Then
+                            If dgv_CSVFile.Item(Pstrc_Plotrows.int_ProjectName, i).Value = "" Then
                                 ' CInt(True) is -1 in VB, so this flag column holds -1 or 0.
-                                dgv_CSVFile.Item(6, i).Value = CInt(chk_Plot_Setup.Checked)
+                                dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_Tateru, i).Value = CInt(chk_Plot_Setup.Checked)
                             End If
                         End If
                     Next
@@ -292,18 +292,18 @@ Partial Public Class frm_Top
             Else
                 lbl_Plot_FukusenTateru.Text = ""
                 For i = 0 To dgv_CSVFile.RowCount - 1
-                    If dgv_CSVFile.Item(4, i).Value = tv_Plot_Outline.SelectedNode.Text Then
-                        If dgv_CSVFile.Item(0, i).Value = "" Then
-                            dgv_CSVFile.Item(6, i).Value = CInt(chk_Plot_Setup.Checked)
-                            dgv_CSVFile.Item(8, i).Value = ""
+                    If dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, i).Value = tv_Plot_Outline.SelectedNode.Text Then
+                        If dgv_CSVFile.Item(Pstrc_Plotrows.int_ProjectName, i).Value = "" Then
+                            dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_Tateru, i).Value = CInt(chk_Plot_Setup.Checked)
+                            dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_Memo, i).Value = ""
                         End If
                     End If
                     ' Unsetting a foreshadowing also clears the recovery flag and target on every
                     ' row that pointed back to this title. This keeps any recovery from referring
                     ' to a setup that is gone.
-                    If dgv_CSVFile.Item(9, i).Value = tv_Plot_Outline.SelectedNode.Text Then
-                        dgv_CSVFile.Item(7, i).Value = 0
-                        dgv_CSVFile.Item(9, i).Value = ""
+                    If dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_KaishuTitle, i).Value = tv_Plot_Outline.SelectedNode.Text Then
+                        dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_Kaishu, i).Value = 0
+                        dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_KaishuTitle, i).Value = ""
                     End If
                 Next
             End If
@@ -342,12 +342,12 @@ Partial Public Class frm_Top
                     chk_Plot_Recovery.Checked = False
                 Else
                     For i = 0 To dgv_CSVFile.RowCount - 1
-                        If dgv_CSVFile.Item(4, i).Value = tv_Plot_Outline.SelectedNode.Text Then
-                            If dgv_CSVFile.Item(0, i).Value = "" Then
+                        If dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, i).Value = tv_Plot_Outline.SelectedNode.Text Then
+                            If dgv_CSVFile.Item(Pstrc_Plotrows.int_ProjectName, i).Value = "" Then
                                 ' -1 is the value CInt(True) gives, matching how the setup flag is
                                 ' stored.
-                                dgv_CSVFile.Item(7, i).Value = -1
-                                dgv_CSVFile.Item(9, i).Value = lbl_Plot_FukusenKaisyu.Text
+                                dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_Kaishu, i).Value = -1
+                                dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_KaishuTitle, i).Value = lbl_Plot_FukusenKaisyu.Text
                             End If
                         End If
                     Next
@@ -357,11 +357,11 @@ Partial Public Class frm_Top
                 lbl_Plot_FukusenTateru2.Text = ""
 
                 For i = 0 To dgv_CSVFile.RowCount - 1
-                    If dgv_CSVFile.Item(4, i).Value = tv_Plot_Outline.SelectedNode.Text Then
-                        If dgv_CSVFile.Item(0, i).Value = "" Then
+                    If dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, i).Value = tv_Plot_Outline.SelectedNode.Text Then
+                        If dgv_CSVFile.Item(Pstrc_Plotrows.int_ProjectName, i).Value = "" Then
                             ' CInt(False) is 0, which clears the recovery flag.
-                            dgv_CSVFile.Item(7, i).Value = CInt(chk_Plot_Recovery.Checked)
-                            dgv_CSVFile.Item(9, i).Value = ""
+                            dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_Kaishu, i).Value = CInt(chk_Plot_Recovery.Checked)
+                            dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_KaishuTitle, i).Value = ""
                         End If
                     End If
                 Next
@@ -412,9 +412,9 @@ Partial Public Class frm_Top
 
                         For i = 0 To arr.Count - 1
                             For j = 0 To dgv_CSVFile.RowCount - 1
-                                If dgv_CSVFile.Item(4, j).Value = CStr(arr(i)) Then
-                                    If dgv_CSVFile.Item(0, j).Value = "" Then
-                                        Call kaishu_list.Add(dgv_CSVFile.Item(5, j).Value)
+                                If dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, j).Value = CStr(arr(i)) Then
+                                    If dgv_CSVFile.Item(Pstrc_Plotrows.int_ProjectName, j).Value = "" Then
+                                        Call kaishu_list.Add(dgv_CSVFile.Item(Pstrc_Plotrows.int_Detail, j).Value)
                                         dgv_CSVFile.Rows.RemoveAt(j)
                                         ' Setting j past the end stops the scan after the first
                                         ' removal. The rows below have shifted up by one, so
@@ -525,8 +525,8 @@ Partial Public Class frm_Top
                         ' Titles must be unique among rows with an empty column 0. Rows with other
                         ' column 0 values are not checked.
                         For i = 0 To dgv_CSVFile.RowCount - 1
-                            If dgv_CSVFile.Item(4, i).Value = inp_Title Then
-                                If dgv_CSVFile.Item(0, i).Value = "" Then
+                            If dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, i).Value = inp_Title Then
+                                If dgv_CSVFile.Item(Pstrc_Plotrows.int_ProjectName, i).Value = "" Then
                                     bolean_R = True
                                 End If
                             End If

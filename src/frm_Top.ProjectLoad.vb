@@ -101,7 +101,7 @@ Partial Public Class frm_Top
                             txt_Plot_Detail.Text = ""
 
                             'Plot.csvを新規作成する
-                            If str_filepass.IndexOf("Plot.csv") >= 0 Then
+                            If str_filepass.IndexOf(Pstrc_FileNames.str_PlotFile) >= 0 Then
                                 ' The form may be topmost; turning that off keeps the input box
                                 ' from opening behind it.
                                 TopMost = False
@@ -113,7 +113,7 @@ Partial Public Class frm_Top
                                     dgv_CSVFile.Rows.Add(str_Title, "", "", "", str_Title, "", 0, 0, "", "")
 
                                     'CSVファイル書き込み
-                                    NewCSVFile(Pstr_DirectoryFolder & "\Plot.csv")
+                                    NewCSVFile(Pstr_DirectoryFolder & "\" & Pstrc_FileNames.str_PlotFile)
                                 Else
                                     ' An empty or cancelled title starts the whole check again, so
                                     ' the user is asked until a title is given or another choice
@@ -125,10 +125,10 @@ Partial Public Class frm_Top
                             End If
 
                             'Idea.csvを新規作成する
-                            If str_filepass.IndexOf("Idea.csv") >= 0 Then
+                            If str_filepass.IndexOf(Pstrc_FileNames.str_IdeaFile) >= 0 Then
 
                                 'CSVファイル書き込み
-                                NewCSVFile(Pstr_DirectoryFolder & "\Idea.csv")
+                                NewCSVFile(Pstr_DirectoryFolder & "\" & Pstrc_FileNames.str_IdeaFile)
                             End If
 
                             FormLoad()
@@ -194,8 +194,8 @@ Partial Public Class frm_Top
                 ' Rows are matched by title, not by node position, so with duplicate titles the
                 ' last matching row fills the fields. The root row, recognised by a non-empty
                 ' column 0, has no detail or foreshadowing to edit.
-                If dgv_CSVFile.Item(0, i).Value <> "" And dgv_CSVFile.Item(4, i).Value = tv_Plot_Outline.SelectedNode.Text() Then
-                    txt_Plot_Title.Text = dgv_CSVFile.Item(4, i).Value
+                If dgv_CSVFile.Item(Pstrc_Plotrows.int_ProjectName, i).Value <> "" And dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, i).Value = tv_Plot_Outline.SelectedNode.Text() Then
+                    txt_Plot_Title.Text = dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, i).Value
                     txt_Plot_Detail.Text = ""
                     chk_Plot_Setup.Checked = False
                     chk_Plot_Recovery.Checked = False
@@ -206,25 +206,25 @@ Partial Public Class frm_Top
                     txt_Plot_Detail.Enabled = False
                     gb_Plot_Fukusen.Enabled = False
                     btn_Plot_Delete.Enabled = False
-                ElseIf dgv_CSVFile.Item(4, i).Value = tv_Plot_Outline.SelectedNode.Text() Then
+                ElseIf dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, i).Value = tv_Plot_Outline.SelectedNode.Text() Then
                     txt_Plot_Detail.Enabled = True
                     gb_Plot_Fukusen.Enabled = True
                     btn_Plot_Delete.Enabled = True
-                    txt_Plot_Title.Text = dgv_CSVFile.Item(4, i).Value
-                    txt_Plot_Detail.Text = dgv_CSVFile.Item(5, i).Value
+                    txt_Plot_Title.Text = dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, i).Value
+                    txt_Plot_Detail.Text = dgv_CSVFile.Item(Pstrc_Plotrows.int_Detail, i).Value
                     ' Columns 6 and 7 hold flags such as 0 or 1; text that is neither a number nor
                     ' True/False throws here.
-                    chk_Plot_Setup.Checked = dgv_CSVFile.Item(6, i).Value
-                    lbl_Plot_FukusenTateru.Text = dgv_CSVFile.Item(8, i).Value
-                    chk_Plot_Recovery.Checked = dgv_CSVFile.Item(7, i).Value
-                    lbl_Plot_FukusenKaisyu.Text = dgv_CSVFile.Item(9, i).Value
+                    chk_Plot_Setup.Checked = dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_Tateru, i).Value
+                    lbl_Plot_FukusenTateru.Text = dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_Memo, i).Value
+                    chk_Plot_Recovery.Checked = dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_Kaishu, i).Value
+                    lbl_Plot_FukusenKaisyu.Text = dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_KaishuTitle, i).Value
 
                     lbl_Plot_FukusenTateru2.Text = ""
                     ' This finds the row whose title equals this row's column 9 and shows its
                     ' column 8. The first match wins, and the label stays empty when none matches.
                     For j = 0 To dgv_CSVFile.RowCount - 1
-                        If dgv_CSVFile.Item(4, j).Value = dgv_CSVFile.Item(9, i).Value Then
-                            lbl_Plot_FukusenTateru2.Text = dgv_CSVFile.Item(8, j).Value
+                        If dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, j).Value = dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_KaishuTitle, i).Value Then
+                            lbl_Plot_FukusenTateru2.Text = dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_Memo, j).Value
                             Exit For
                         End If
                     Next j
@@ -279,19 +279,19 @@ Partial Public Class frm_Top
         Dim str As String = ""
 
         'ファイルの存在チェック(Plot.csv)
-        If File.Exists(Pstr_DirectoryFolder & "\Plot.csv") = False Then
+        If File.Exists(Pstr_DirectoryFolder & "\" & Pstrc_FileNames.str_PlotFile) = False Then
             ' Returns "" when both files exist, otherwise the missing names, e.g.
             ' "Plot.csvとIdea.csv". Callers test with IndexOf, so both files can be created in one
             ' pass.
-            str = "Plot.csv"
+            str = Pstrc_FileNames.str_PlotFile
         End If
 
         'ファイルの存在チェック(Idea.csv)
-        If File.Exists(Pstr_DirectoryFolder & "\Idea.csv") = False Then
+        If File.Exists(Pstr_DirectoryFolder & "\" & Pstrc_FileNames.str_IdeaFile) = False Then
             If str <> "" Then
-                str = str & "とIdea.csv"
+                str = str & "と" & Pstrc_FileNames.str_IdeaFile
             Else
-                str = "Idea.csv"
+                str = Pstrc_FileNames.str_IdeaFile
             End If
         End If
 
@@ -318,10 +318,10 @@ Partial Public Class frm_Top
         Dim str_KouNo As String
         Dim siNum As Integer
 
-        P_MojiCodeChange(Pstr_DirectoryFolder & "\Plot.csv")
+        P_MojiCodeChange(Pstr_DirectoryFolder & "\" & Pstrc_FileNames.str_PlotFile)
 
         'CSVファイル読込
-        TextFieldParser = New FileIO.TextFieldParser(Pstr_DirectoryFolder & "\Plot.csv", System.Text.Encoding.GetEncoding("UTF-8"))
+        TextFieldParser = New FileIO.TextFieldParser(Pstr_DirectoryFolder & "\" & Pstrc_FileNames.str_PlotFile, System.Text.Encoding.GetEncoding("UTF-8"))
 
         '区切り文字はコンマ
         TextFieldParser.TextFieldType = FileIO.FieldType.Delimited
@@ -340,7 +340,7 @@ Partial Public Class frm_Top
                     Line = TextFieldParser.ReadFields
 
                     For i = 0 To Line.Count - 1
-                        If i = 5 Then
+                        If i = Pstrc_Plotrows.int_Detail Then
                             ' Details are saved on one CSV line with each line break written as "\|".
                             ' This turns them back into line breaks, and only field 5 is decoded.
                             Line(i) = Line(i).Replace("\|", System.Environment.NewLine)
@@ -355,7 +355,7 @@ Partial Public Class frm_Top
                 ' other row must hold a number in column 1, because CInt of an empty string throws;
                 ' columns 2 and 3 may be empty.
                 If i = 0 Then
-                    dgv_CSVFile.Item(10, i).Value = 0
+                    dgv_CSVFile.Item(Pstrc_Plotrows.int_ShouSetsuKouSort, i).Value = 0
                 Else
                     ' The key makes depth outweigh position. Chapters sort below sections, and
                     ' sections below items. So every parent node exists before a child is inserted,
@@ -363,14 +363,14 @@ Partial Public Class frm_Top
                     ' the current child count. Example: chapter 2, section 0, item 1 gives 3 + 1000 +
                     ' 20000 = 21003. This ordering holds only while chapter numbers stay under 1000
                     ' and section numbers under 10.
-                    siNum = CInt(dgv_CSVFile.Item(1, i).Value) + 1
-                    If CStr(dgv_CSVFile.Item(2, i).Value) <> "" Then
-                        siNum = siNum + (CInt(dgv_CSVFile.Item(2, i).Value) + 1) * 1000
+                    siNum = CInt(dgv_CSVFile.Item(Pstrc_Plotrows.int_Shou, i).Value) + 1
+                    If CStr(dgv_CSVFile.Item(Pstrc_Plotrows.int_Setsu, i).Value) <> "" Then
+                        siNum = siNum + (CInt(dgv_CSVFile.Item(Pstrc_Plotrows.int_Setsu, i).Value) + 1) * 1000
                     End If
-                    If CStr(dgv_CSVFile.Item(3, i).Value) <> "" Then
-                        siNum = siNum + (CInt(dgv_CSVFile.Item(3, i).Value) + 1) * 10000
+                    If CStr(dgv_CSVFile.Item(Pstrc_Plotrows.int_Kou, i).Value) <> "" Then
+                        siNum = siNum + (CInt(dgv_CSVFile.Item(Pstrc_Plotrows.int_Kou, i).Value) + 1) * 10000
                     End If
-                    dgv_CSVFile.Item(10, i).Value = siNum
+                    dgv_CSVFile.Item(Pstrc_Plotrows.int_ShouSetsuKouSort, i).Value = siNum
                 End If
             Next i
 
@@ -378,22 +378,22 @@ Partial Public Class frm_Top
 
             'リストボックスにデータセット
             For i = 0 To dgv_CSVFile.RowCount - 1
-                If dgv_CSVFile.Item(0, i).Value <> "" Then
-                    tv_Plot_Outline.Nodes.Add(dgv_CSVFile.Item(4, i).Value)
-                ElseIf CStr(dgv_CSVFile.Item(2, i).Value) = "" Then
-                    str_SyouNo = dgv_CSVFile.Item(1, i).Value
-                    tv_Plot_Outline.Nodes(0).Nodes.Insert(CInt(str_SyouNo), New TreeNode(dgv_CSVFile.Item(4, i).Value))
-                ElseIf CStr(dgv_CSVFile.Item(3, i).Value) = "" Then
-                    str_SyouNo = dgv_CSVFile.Item(1, i).Value
-                    str_SetsuNo = dgv_CSVFile.Item(2, i).Value
+                If dgv_CSVFile.Item(Pstrc_Plotrows.int_ProjectName, i).Value <> "" Then
+                    tv_Plot_Outline.Nodes.Add(dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, i).Value)
+                ElseIf CStr(dgv_CSVFile.Item(Pstrc_Plotrows.int_Setsu, i).Value) = "" Then
+                    str_SyouNo = dgv_CSVFile.Item(Pstrc_Plotrows.int_Shou, i).Value
+                    tv_Plot_Outline.Nodes(0).Nodes.Insert(CInt(str_SyouNo), New TreeNode(dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, i).Value))
+                ElseIf CStr(dgv_CSVFile.Item(Pstrc_Plotrows.int_Kou, i).Value) = "" Then
+                    str_SyouNo = dgv_CSVFile.Item(Pstrc_Plotrows.int_Shou, i).Value
+                    str_SetsuNo = dgv_CSVFile.Item(Pstrc_Plotrows.int_Setsu, i).Value
 
-                    tv_Plot_Outline.Nodes(0).Nodes(CInt(str_SyouNo)).Nodes.Insert(CInt(str_SetsuNo), dgv_CSVFile.Item(4, i).Value)
+                    tv_Plot_Outline.Nodes(0).Nodes(CInt(str_SyouNo)).Nodes.Insert(CInt(str_SetsuNo), dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, i).Value)
                 Else
-                    str_SyouNo = dgv_CSVFile.Item(1, i).Value
-                    str_SetsuNo = dgv_CSVFile.Item(2, i).Value
-                    str_KouNo = dgv_CSVFile.Item(3, i).Value
+                    str_SyouNo = dgv_CSVFile.Item(Pstrc_Plotrows.int_Shou, i).Value
+                    str_SetsuNo = dgv_CSVFile.Item(Pstrc_Plotrows.int_Setsu, i).Value
+                    str_KouNo = dgv_CSVFile.Item(Pstrc_Plotrows.int_Kou, i).Value
 
-                    tv_Plot_Outline.Nodes(0).Nodes(CInt(str_SyouNo)).Nodes(CInt(str_SetsuNo)).Nodes.Insert(CInt(str_KouNo), dgv_CSVFile.Item(4, i).Value)
+                    tv_Plot_Outline.Nodes(0).Nodes(CInt(str_SyouNo)).Nodes(CInt(str_SetsuNo)).Nodes.Insert(CInt(str_KouNo), dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, i).Value)
                 End If
             Next i
 
@@ -449,9 +449,9 @@ Partial Public Class frm_Top
         list_Idea_Idea.Columns.Add("詳細", 300)
 
 
-        P_MojiCodeChange(Pstr_DirectoryFolder & "\Idea.csv")
+        P_MojiCodeChange(Pstr_DirectoryFolder & "\" & Pstrc_FileNames.str_IdeaFile)
         'CSVファイル読込
-        TextFieldParser = New FileIO.TextFieldParser(Pstr_DirectoryFolder & "\Idea.csv", System.Text.Encoding.UTF8)
+        TextFieldParser = New FileIO.TextFieldParser(Pstr_DirectoryFolder & "\" & Pstrc_FileNames.str_IdeaFile, System.Text.Encoding.UTF8)
 
         '区切り文字はコンマ
         TextFieldParser.TextFieldType = FileIO.FieldType.Delimited

@@ -62,7 +62,7 @@ Partial Public Class frm_Top
         For i_cnt As Integer = 0 To dgv_CSVFile.RowCount - 1
             ' Rows added by PlotDataAdd hold 0 here. 0 compares unequal to True, so a new scene
             ' counts as neither set up nor resolved.
-            If dgv_CSVFile(6, i_cnt).Value = True Then
+            If dgv_CSVFile(Pstrc_Plotrows.int_Fukusen_Tateru, i_cnt).Value = True Then
                 i_Fukusen = i_Fukusen + 1
             End If
         Next
@@ -103,7 +103,7 @@ Partial Public Class frm_Top
             For i As Integer = 0 To dgv_CSVFile.RowCount - 1
                 ' Titles are the key that the layout save matches on. Only rows with an empty
                 ' column 0 are compared.
-                If dgv_CSVFile(4, i).Value = txt_Plot_Title.Text AndAlso dgv_CSVFile(0, i).Value = "" Then
+                If dgv_CSVFile(Pstrc_Plotrows.int_Title, i).Value = txt_Plot_Title.Text AndAlso dgv_CSVFile(Pstrc_Plotrows.int_ProjectName, i).Value = "" Then
                     i_Cnt += 1
                 End If
             Next
@@ -170,14 +170,14 @@ Partial Public Class frm_Top
                     ' equalled 0 or 5, the earlier case would win and the record would get no line
                     ' break.
                     Select Case i_Coulumn
-                        Case 0  'カンマ区切りが無いので0時と5時で分けています
+                        Case Pstrc_Plotrows.int_ProjectName  'カンマ区切りが無いので0時と5時で分けています
                             'カンマが含まれていればダブルクォーテーションで囲む
                             s_Datawork = dgv_CSVFile.Rows(i_Row).Cells(i_Coulumn).Value
                             If 0 <= s_Datawork.IndexOf(",") Then
                                 s_Datawork = s_DoubleQuotation & s_Datawork & s_DoubleQuotation
                             End If
                             s_Str.Append(s_Datawork)
-                        Case 5  'がっちゃんこ情報なのでカンマ区切り無し
+                        Case Pstrc_Plotrows.int_Detail  'がっちゃんこ情報なのでカンマ区切り無し
                             s_Datawork = dgv_CSVFile.Rows(i_Row).Cells(i_Coulumn).Value
                             If 0 <= s_Datawork.IndexOf(",") Then
                                 s_Datawork = s_DoubleQuotation & s_Datawork & s_DoubleQuotation
@@ -260,9 +260,9 @@ Partial Public Class frm_Top
             'ツリービューレイアウトを保存
             SaveTreeViewLayout()
             'プロットCSV保存
-            SaveToCsv(txt_Setting_Filepass.Text & "\Plot.csv")
+            SaveToCsv(txt_Setting_Filepass.Text & "\" & Pstrc_FileNames.str_PlotFile)
             'Idea.CSV保存
-            IdeaFileSave(txt_Setting_Filepass.Text & "\Idea.csv")
+            IdeaFileSave(txt_Setting_Filepass.Text & "\" & Pstrc_FileNames.str_IdeaFile)
 
             '保存パス保存
             My.Settings.str_Dirctorypass = txt_Setting_Filepass.Text
@@ -298,8 +298,8 @@ Partial Public Class frm_Top
                 Case Windows.Forms.DialogResult.Yes
                     SaveTreeViewLayout()
                     'プロットCSV保存
-                    SaveToCsv(txt_Setting_Filepass.Text & "\Plot.csv")
-                    IdeaFileSave(txt_Setting_Filepass.Text & "\Idea.csv")
+                    SaveToCsv(txt_Setting_Filepass.Text & "\" & Pstrc_FileNames.str_PlotFile)
+                    IdeaFileSave(txt_Setting_Filepass.Text & "\" & Pstrc_FileNames.str_IdeaFile)
 
                     ss_Label.Text = "保存しました"
                     ss_Progressbar.Value = 0
@@ -357,10 +357,10 @@ Partial Public Class frm_Top
             s_Treename_Nothing = tv_Plot_Outline.Nodes(0).Nodes(i_FirstLoop).Text
             '第一ループ1階層の処理終了
             For i_FirstFindLoop As Integer = 0 To dgv_CSVFile.RowCount - 1
-                If dgv_CSVFile(4, i_FirstFindLoop).Value = s_Treename_Nothing Then
-                    dgv_CSVFile(1, i_FirstFindLoop).Value = i_FirstLoop
-                    dgv_CSVFile(2, i_FirstFindLoop).Value = ""
-                    dgv_CSVFile(3, i_FirstFindLoop).Value = ""
+                If dgv_CSVFile(Pstrc_Plotrows.int_Title, i_FirstFindLoop).Value = s_Treename_Nothing Then
+                    dgv_CSVFile(Pstrc_Plotrows.int_Shou, i_FirstFindLoop).Value = i_FirstLoop
+                    dgv_CSVFile(Pstrc_Plotrows.int_Setsu, i_FirstFindLoop).Value = ""
+                    dgv_CSVFile(Pstrc_Plotrows.int_Kou, i_FirstFindLoop).Value = ""
                     '子ノードを探す処理開始
                     i_Add = tv_Plot_Outline.Nodes(0).Nodes(i_FirstLoop).GetNodeCount(False)
 
@@ -368,20 +368,20 @@ Partial Public Class frm_Top
                         s_Treename_S = tv_Plot_Outline.Nodes(0).Nodes(i_FirstLoop).Nodes(i_SLoop).Text
                         '第一ループ2階層の処理開始
                         For i_SFindLoop As Integer = 0 To dgv_CSVFile.RowCount - 1
-                            If dgv_CSVFile(4, i_SFindLoop).Value = s_Treename_S Then
-                                dgv_CSVFile(1, i_SFindLoop).Value = i_FirstLoop
-                                dgv_CSVFile(2, i_SFindLoop).Value = i_SLoop
-                                dgv_CSVFile(3, i_SFindLoop).Value = ""
+                            If dgv_CSVFile(Pstrc_Plotrows.int_Title, i_SFindLoop).Value = s_Treename_S Then
+                                dgv_CSVFile(Pstrc_Plotrows.int_Shou, i_SFindLoop).Value = i_FirstLoop
+                                dgv_CSVFile(Pstrc_Plotrows.int_Setsu, i_SFindLoop).Value = i_SLoop
+                                dgv_CSVFile(Pstrc_Plotrows.int_Kou, i_SFindLoop).Value = ""
                                 '3階層の子ノードを探す処理開始
                                 i_Add = tv_Plot_Outline.Nodes(0).Nodes(i_FirstLoop).Nodes(i_SLoop).GetNodeCount(False)
                                 For i_SSLoop As Integer = 0 To i_Add - 1
                                     s_Treename_SS = tv_Plot_Outline.Nodes(0).Nodes(i_FirstLoop).Nodes(i_SLoop).Nodes(i_SSLoop).Text
                                     '3階層ループ開始
                                     For i_SSFindLoop As Integer = 0 To dgv_CSVFile.RowCount - 1
-                                        If dgv_CSVFile(4, i_SSFindLoop).Value = s_Treename_SS Then
-                                            dgv_CSVFile(1, i_SSFindLoop).Value = i_FirstLoop
-                                            dgv_CSVFile(2, i_SSFindLoop).Value = i_SLoop
-                                            dgv_CSVFile(3, i_SSFindLoop).Value = i_SSLoop
+                                        If dgv_CSVFile(Pstrc_Plotrows.int_Title, i_SSFindLoop).Value = s_Treename_SS Then
+                                            dgv_CSVFile(Pstrc_Plotrows.int_Shou, i_SSFindLoop).Value = i_FirstLoop
+                                            dgv_CSVFile(Pstrc_Plotrows.int_Setsu, i_SSFindLoop).Value = i_SLoop
+                                            dgv_CSVFile(Pstrc_Plotrows.int_Kou, i_SSFindLoop).Value = i_SSLoop
                                         End If
                                     Next
                                 Next
@@ -796,7 +796,7 @@ Partial Public Class frm_Top
         Dim int_FukusenKaishu As Integer = 0
 
         For i_cnt As Integer = 0 To dgv_CSVFile.RowCount - 1
-            If dgv_CSVFile(7, i_cnt).Value = True Then
+            If dgv_CSVFile(Pstrc_Plotrows.int_Fukusen_Kaishu, i_cnt).Value = True Then
                 int_FukusenKaishu = int_FukusenKaishu + 1
             End If
         Next

@@ -7,8 +7,8 @@ Partial Public Class frm_Top
 
     Friend WithEvents lbl_Plot_FukusenTateru2 As System.Windows.Forms.Label
     ''' <summary>
-    ''' These column fields belong to dgv_CSVFile. Keep their order in step with any code that reads
-    ''' or writes cells by index.
+    ''' These column fields belong to dgv_CSVFile. Keep their order in step with Pstrc_Plotrows, the
+    ''' indices that code reads and writes cells by.
     ''' </summary>
     Friend WithEvents dgv_ProjectName As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents dgv_Syou As System.Windows.Forms.DataGridViewTextBoxColumn

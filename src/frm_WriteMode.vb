@@ -142,35 +142,35 @@ Public Class frm_WriteMode
                 ' Each row whose column 4 equals the selected text is matched. The text is rebuilt
                 ' from scratch for each match, so with duplicate titles the last matching row
                 ' wins.
-                If frm_Top.dgv_CSVFile.Item(4, i_Row).Value = Trim(Me.list_Outline.SelectedItem) Then
+                If frm_Top.dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, i_Row).Value = Trim(Me.list_Outline.SelectedItem) Then
 
                     str_WriteMode = "【題名】" + vbCrLf + _
-                        frm_Top.dgv_CSVFile.Item(4, i_Row).Value + vbCrLf + vbCrLf
+                        frm_Top.dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, i_Row).Value + vbCrLf + vbCrLf
 
                     str_WriteMode = str_WriteMode + "【詳細】" + vbCrLf + _
-                        frm_Top.dgv_CSVFile.Item(5, i_Row).Value + vbCrLf + vbCrLf
+                        frm_Top.dgv_CSVFile.Item(Pstrc_Plotrows.int_Detail, i_Row).Value + vbCrLf + vbCrLf
 
                     ' Columns 6 and 7 are treated as flags that gate the foreshadowing note
                     ' (column 8) and the payoff title (column 9).
-                    If frm_Top.dgv_CSVFile.Item(6, i_Row).Value Then
+                    If frm_Top.dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_Tateru, i_Row).Value Then
 
                         str_WriteMode = str_WriteMode + "【伏線メモ】" + vbCrLf + _
-                            frm_Top.dgv_CSVFile.Item(8, i_Row).Value + vbCrLf + vbCrLf
+                            frm_Top.dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_Memo, i_Row).Value + vbCrLf + vbCrLf
 
                     End If
 
-                    If frm_Top.dgv_CSVFile.Item(7, i_Row).Value Then
+                    If frm_Top.dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_Kaishu, i_Row).Value Then
 
                         str_WriteMode = str_WriteMode + "【伏線回収タイトル】" + vbCrLf + _
-                            "『" + frm_Top.dgv_CSVFile.Item(9, i_Row).Value + "』" + vbCrLf
+                            "『" + frm_Top.dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_KaishuTitle, i_Row).Value + "』" + vbCrLf
 
                         For i_Row02 As Integer = 0 To frm_Top.dgv_CSVFile.RowCount - 1
 
                             ' Payoff rows are found by matching their column 4 to this row's
                             ' column 9. Every match adds its column 8 note on its own line.
-                            If frm_Top.dgv_CSVFile.Item(4, i_Row02).Value = frm_Top.dgv_CSVFile.Item(9, i_Row).Value Then
+                            If frm_Top.dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, i_Row02).Value = frm_Top.dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_KaishuTitle, i_Row).Value Then
 
-                                str_WriteMode = str_WriteMode + vbCrLf + frm_Top.dgv_CSVFile.Item(8, i_Row02).Value
+                                str_WriteMode = str_WriteMode + vbCrLf + frm_Top.dgv_CSVFile.Item(Pstrc_Plotrows.int_Fukusen_Memo, i_Row02).Value
 
                             End If
 
