@@ -15,7 +15,7 @@ Public Class frm_IdeaChoose
 
   Private Sub btn_IdeaChoose_OK_Click(sender As Object, e As EventArgs) Handles btn_IdeaChoose_OK.Click
 
-    Dim lviRead As New ListViewItem
+    Dim lviRead As ListViewItem
 
     Try
       lviRead = list_IdeaChoose_Idea.SelectedItems(0)

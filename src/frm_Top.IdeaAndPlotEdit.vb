@@ -72,7 +72,7 @@ Partial Public Class frm_Top
                             End If
                         Next
                         If boleen_R Then
-                            str_Result = MessageBox.Show("同じ題名が既にあります、" & vbCrLf & "別の題名にしてください", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                            MessageBox.Show("同じ題名が既にあります、" & vbCrLf & "別の題名にしてください", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                             Me.ActiveControl = txt_Idea_Title
                             Exit Sub
                         Else
@@ -90,7 +90,7 @@ Partial Public Class frm_Top
                             End If
                         Next
                         If boleen_R Then
-                            str_Result = MessageBox.Show("同じ題名が既にあります、" & vbCrLf & "別の題名にしてください", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                            MessageBox.Show("同じ題名が既にあります、" & vbCrLf & "別の題名にしてください", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                             Me.ActiveControl = txt_Idea_Title
                             Exit Sub
                         Else
@@ -108,7 +108,7 @@ Partial Public Class frm_Top
                     End If
                 End If
             Else
-                str_Result = MessageBox.Show("題名は必ず入力してください", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                MessageBox.Show("題名は必ず入力してください", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                 Me.ActiveControl = txt_Idea_Title
             End If
 
@@ -538,13 +538,13 @@ Partial Public Class frm_Top
                             PlotDataAdd(inp_Title, inp_Detail)
                         Else
                             If Pbol_CancelButton = False Then
-                                str_Result = MessageBox.Show("同じ題名が既にあります、" & vbCrLf & "別の題名にしてください", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                                MessageBox.Show("同じ題名が既にあります、" & vbCrLf & "別の題名にしてください", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                             End If
                         End If
 
                     End If
                 Else
-                    str_Result = MessageBox.Show("4階層より深い位置に追加は出来ません", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                    MessageBox.Show("4階層より深い位置に追加は出来ません", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
 
                 End If
 
@@ -552,7 +552,7 @@ Partial Public Class frm_Top
                 tv_Plot_Outline.Focus()
 
             Else
-                str_Result = MessageBox.Show("追加する箇所をマウスで選択してください", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                MessageBox.Show("追加する箇所をマウスで選択してください", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
 
             End If
 

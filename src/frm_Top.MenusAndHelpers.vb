@@ -22,7 +22,7 @@ Partial Public Class frm_Top
 
     Private Sub menu_Version_Click(sender As Object, e As EventArgs) Handles menu_Version.Click
         Try
-            Dim dresult As DialogResult = MessageBox.Show("プロット作成ツール" & vbCrLf & vbCrLf & "ぷろっとプロット" & vbCrLf & "バージョン 2.00" & vbCrLf & vbCrLf & "著作者：zalnefen", "バージョン情報", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
+            MessageBox.Show("プロット作成ツール" & vbCrLf & vbCrLf & "ぷろっとプロット" & vbCrLf & "バージョン 2.00" & vbCrLf & vbCrLf & "著作者：zalnefen", "バージョン情報", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "プログラムエラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

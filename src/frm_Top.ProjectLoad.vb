@@ -503,7 +503,7 @@ Partial Public Class frm_Top
     Private Sub btn_Idea_Edit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Idea_Edit.Click
 
         Try
-            Dim lvitem As New ListViewItem
+            Dim lvitem As ListViewItem
 
             ' SelectedIndexChanged enables this button only while an item is selected, so
             ' SelectedItems(0) exists.

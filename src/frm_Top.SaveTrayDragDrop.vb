@@ -88,14 +88,13 @@ Partial Public Class frm_Top
         Dim i_Cnt As Integer = 0
 
         Try
-            i_Cnt = 0
 
             ' Mono validates the box on close even when no scene was ever selected.
             If tv_Plot_Outline.SelectedNode Is Nothing Then Return
             If txt_Plot_Title.Text = "" Then
                 ' Cancelling keeps focus in the title box until a title is entered.
                 e.Cancel = True
-                Dim R As DialogResult = MessageBox.Show("題名を空白には出来ません", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                MessageBox.Show("題名を空白には出来ません", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                 Return
 
             End If
@@ -112,7 +111,7 @@ Partial Public Class frm_Top
             ' carry this title.
             If i_Cnt > 1 Then
                 e.Cancel = True
-                Dim R As DialogResult = MessageBox.Show("同じ題名が既にあります、" & vbCrLf & "別の題名にしてください", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                MessageBox.Show("同じ題名が既にあります、" & vbCrLf & "別の題名にしてください", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
             End If
 
         Catch ex As Exception
@@ -638,7 +637,6 @@ Partial Public Class frm_Top
                 '作業変数
                 Dim i_SourceLevel As Integer
                 Dim i_SourceTotal_Chiled As Integer
-                Dim i_SourceTotal_GrandChiled As Integer
                 Dim i_Tmp_Loop1 As Integer
 
                 'ドロップされたデータを取得
@@ -674,7 +672,6 @@ Partial Public Class frm_Top
 
                         For i_Tmp_Loop1 = 0 To i_SourceTotal_Chiled - 1
                             If node_Source.Nodes(i_Tmp_Loop1).GetNodeCount(False) <> 0 Then
-                                i_SourceTotal_GrandChiled = node_Source.Nodes(i_Tmp_Loop1).GetNodeCount(False)
                                 'Level3
                                 i_SourceLevel = 3
                             End If
@@ -697,7 +694,7 @@ Partial Public Class frm_Top
 
                     Else
                         'Level4より上の位置にドロップされた場合
-                        Dim R As DialogResult = MessageBox.Show("4階層より深い位置に追加は出来ません", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                        MessageBox.Show("4階層より深い位置に追加は出来ません", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                         ' Nothing is added or removed, so the dragged node is kept where it was.
                         e.Effect = DragDropEffects.None
 
