@@ -3,11 +3,11 @@ Partial Public Class frm_Top
 
     Private Sub btn_Idea_Cancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Idea_Cancel.Click
         Try
-            Dim str_Result As DialogResult
+            Dim dia_Result As DialogResult
 
-            str_Result = MessageBox.Show("変更したアイデアを取り止めますか？", "アイデアの破棄", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
+            dia_Result = MessageBox.Show("変更したアイデアを取り止めますか？", "アイデアの破棄", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
 
-            If str_Result = Windows.Forms.DialogResult.Yes Then
+            If dia_Result = Windows.Forms.DialogResult.Yes Then
                 Call IdeaEditAfter()
                 ' Edit and delete act on the first selected item, so they stay off without a
                 ' selection.
@@ -40,8 +40,8 @@ Partial Public Class frm_Top
 
     Private Sub btn_Idea_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Idea_OK.Click
         Try
-            Dim str_Result As DialogResult
-            Dim boleen_R As Boolean
+            Dim dia_Result As DialogResult
+            Dim bol_Duplicate As Boolean
             Dim lvitem_Add As ListViewItem
             Dim i As Integer
 
@@ -50,12 +50,12 @@ Partial Public Class frm_Top
             If Trim(txt_Idea_Title.Text) <> "" Then
                 ' The first two characters of the caption are reused as the verb in the prompt and
                 ' its title.
-                str_Result = MessageBox.Show("入力したアイデアを" & Mid(btn_Idea_OK.Text, 1, 2) & "しますか？", "アイデアの" & Mid(btn_Idea_OK.Text, 1, 2), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
+                dia_Result = MessageBox.Show("入力したアイデアを" & Mid(btn_Idea_OK.Text, 1, 2) & "しますか？", "アイデアの" & Mid(btn_Idea_OK.Text, 1, 2), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
 
-                If str_Result = Windows.Forms.DialogResult.Yes Then
+                If dia_Result = Windows.Forms.DialogResult.Yes Then
                     lvitem_Add = New ListViewItem
 
-                    boleen_R = False
+                    bol_Duplicate = False
 
                     lvitem_Add.Text = txt_Idea_Title.Text
                     lvitem_Add.SubItems.Add(txt_Idea_Detail.Text)
@@ -68,10 +68,10 @@ Partial Public Class frm_Top
                             If list_Idea_Idea.Items.Item(i).SubItems(0).Text = txt_Idea_Title.Text Then
                                 ' Setting i to Count ends the loop at the first duplicate.
                                 i = list_Idea_Idea.Items.Count
-                                boleen_R = True
+                                bol_Duplicate = True
                             End If
                         Next
-                        If boleen_R Then
+                        If bol_Duplicate Then
                             MessageBox.Show("同じ題名が既にあります、" & vbCrLf & "別の題名にしてください", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                             Me.ActiveControl = txt_Idea_Title
                             Exit Sub
@@ -85,11 +85,11 @@ Partial Public Class frm_Top
                                 ' so an item can keep its title.
                                 If CInt(txt_Idea_Hidden_Index.Text) = list_Idea_Idea.Items.Item(i).Index Then
                                 Else
-                                    boleen_R = True
+                                    bol_Duplicate = True
                                 End If
                             End If
                         Next
-                        If boleen_R Then
+                        If bol_Duplicate Then
                             MessageBox.Show("同じ題名が既にあります、" & vbCrLf & "別の題名にしてください", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                             Me.ActiveControl = txt_Idea_Title
                             Exit Sub
@@ -135,11 +135,11 @@ Partial Public Class frm_Top
 
     Private Sub btn_Idea_Del_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Idea_Del.Click
         Try
-            Dim str_Result As DialogResult
+            Dim dia_Result As DialogResult
 
-            str_Result = MessageBox.Show("選択したアイデアをリストから削除しますか？", "アイデアの削除", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2)
+            dia_Result = MessageBox.Show("選択したアイデアをリストから削除しますか？", "アイデアの削除", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2)
 
-            If str_Result = Windows.Forms.DialogResult.Yes Then
+            If dia_Result = Windows.Forms.DialogResult.Yes Then
                 ' Requires a selection. With none, SelectedItems(0) throws and the catch shows the
                 ' message.
                 list_Idea_Idea.Items.RemoveAt(list_Idea_Idea.SelectedItems(0).Index)
@@ -378,43 +378,43 @@ Partial Public Class frm_Top
 
     Private Sub btn_Plot_Delete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Plot_Delete.Click
         Try
-            Dim str_Result As DialogResult
+            Dim dia_Result As DialogResult
             Dim lvitem_add As ListViewItem
-            Dim arr As ArrayList
-            Dim kaishu_list As ArrayList
+            Dim title_list As ArrayList
+            Dim detail_list As ArrayList
             Dim i, j, k, m As Integer
 
             ' With no nodes left there is nothing to delete, so the button is turned off.
             If tv_Plot_Outline.GetNodeCount(True) <> 0 Then
                 If txt_Plot_Title.Text <> "" Then
-                    str_Result = MessageBox.Show("選択したプロットを削除しますか？" & vbCrLf & "下層のプロットも同時に削除されます", "プロットの削除", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2)
+                    dia_Result = MessageBox.Show("選択したプロットを削除しますか？" & vbCrLf & "下層のプロットも同時に削除されます", "プロットの削除", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2)
 
-                    If str_Result = Windows.Forms.DialogResult.Yes Then
+                    If dia_Result = Windows.Forms.DialogResult.Yes Then
 
-                        arr = New ArrayList
-                        kaishu_list = New ArrayList
-                        arr.Add(tv_Plot_Outline.SelectedNode.Text)
+                        title_list = New ArrayList
+                        detail_list = New ArrayList
+                        title_list.Add(tv_Plot_Outline.SelectedNode.Text)
 
                         ' Collects the selected node and two levels beneath it, parents before
                         ' children. Titles are what link tree nodes to grid rows.
                         If tv_Plot_Outline.SelectedNode.GetNodeCount(False) <> 0 Then
                             k = tv_Plot_Outline.SelectedNode.GetNodeCount(False)
                             For i = 0 To k - 1
-                                arr.Add(tv_Plot_Outline.SelectedNode.Nodes(i).Text)
+                                title_list.Add(tv_Plot_Outline.SelectedNode.Nodes(i).Text)
                                 If tv_Plot_Outline.SelectedNode.Nodes(i).GetNodeCount(False) <> 0 Then
                                     j = tv_Plot_Outline.SelectedNode.Nodes(i).GetNodeCount(False)
                                     For m = 0 To j - 1
-                                        arr.Add(tv_Plot_Outline.SelectedNode.Nodes(i).Nodes(m).Text)
+                                        title_list.Add(tv_Plot_Outline.SelectedNode.Nodes(i).Nodes(m).Text)
                                     Next
                                 End If
                             Next i
                         End If
 
-                        For i = 0 To arr.Count - 1
+                        For i = 0 To title_list.Count - 1
                             For j = 0 To dgv_CSVFile.RowCount - 1
-                                If dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, j).Value = CStr(arr(i)) Then
+                                If dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, j).Value = CStr(title_list(i)) Then
                                     If dgv_CSVFile.Item(Pstrc_Plotrows.int_ProjectName, j).Value = "" Then
-                                        Call kaishu_list.Add(dgv_CSVFile.Item(Pstrc_Plotrows.int_Detail, j).Value)
+                                        Call detail_list.Add(dgv_CSVFile.Item(Pstrc_Plotrows.int_Detail, j).Value)
                                         dgv_CSVFile.Rows.RemoveAt(j)
                                         ' Setting j past the end stops the scan after the first
                                         ' removal. The rows below have shifted up by one, so
@@ -429,12 +429,12 @@ Partial Public Class frm_Top
                         ' When the setting is on, each deleted item returns to the idea list as
                         ' title and detail, in the order collected.
                         If chk_Setting_Delete.Checked Then
-                            For i = 0 To arr.Count - 1
-                                lvitem_add = New ListViewItem(CStr(arr.Item(i)))
-                                ' kaishu_list is filled in step with arr, so this lookup relies on
-                                ' every title in arr having had exactly one matching row removed
-                                ' above.
-                                lvitem_add.SubItems.Add(CStr(kaishu_list.Item(i)))
+                            For i = 0 To title_list.Count - 1
+                                lvitem_add = New ListViewItem(CStr(title_list.Item(i)))
+                                ' detail_list is filled in step with title_list, so this lookup
+                                ' relies on every title in title_list having had exactly one
+                                ' matching row removed above.
+                                lvitem_add.SubItems.Add(CStr(detail_list.Item(i)))
                                 list_Idea_Idea.Items.Add(lvitem_add)
                             Next i
                         End If
@@ -470,8 +470,8 @@ Partial Public Class frm_Top
 
     Private Sub btn_Plot_Add_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Plot_Add.Click
         Try
-            Dim bolean_R As Boolean
-            Dim str_Result As DialogResult
+            Dim bol_Duplicate As Boolean
+            Dim dia_Result As DialogResult
             Dim inp_Detail As String
             Dim inp_Title As String
             Dim i As Integer
@@ -480,11 +480,11 @@ Partial Public Class frm_Top
                 ' A child goes one level below the selection. Selections at levels 0 to 2 allow
                 ' new items at levels 1 to 3, which keeps the tree to four levels.
                 If tv_Plot_Outline.SelectedNode.Level <= 2 Then
-                    bolean_R = False
+                    bol_Duplicate = False
 
                     If list_Idea_Idea.Items.Count > 0 Then
-                        str_Result = MessageBox.Show("アイデアリストから選択しますか？", "新しい項目の追加", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2)
-                        If str_Result = Windows.Forms.DialogResult.Yes Then
+                        dia_Result = MessageBox.Show("アイデアリストから選択しますか？", "新しい項目の追加", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2)
+                        If dia_Result = Windows.Forms.DialogResult.Yes Then
                             frm_IdeaChoose.list_IdeaChoose_Idea.Clear()
                             For i = 0 To list_Idea_Idea.Items.Count - 1
                                 ' A ListViewItem can belong to only one ListView, so copies are
@@ -527,11 +527,11 @@ Partial Public Class frm_Top
                         For i = 0 To dgv_CSVFile.RowCount - 1
                             If dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, i).Value = inp_Title Then
                                 If dgv_CSVFile.Item(Pstrc_Plotrows.int_ProjectName, i).Value = "" Then
-                                    bolean_R = True
+                                    bol_Duplicate = True
                                 End If
                             End If
                         Next
-                        If bolean_R = False Then
+                        If bol_Duplicate = False Then
                             ''TreeView上に表示する。
                             tv_Plot_Outline.SelectedNode.Nodes.Add(New TreeNode(inp_Title))
                             tv_Plot_Outline.SelectedNode.Expand()

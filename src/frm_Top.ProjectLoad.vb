@@ -184,7 +184,7 @@ Partial Public Class frm_Top
         bol_FormLoaded = True
     End Sub
 
-    Private Sub tv_Outline_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tv_Plot_Outline.AfterSelect
+    Private Sub tv_Plot_Outline_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tv_Plot_Outline.AfterSelect
 
         Dim i As Integer
         Dim j As Integer

@@ -151,7 +151,7 @@ Partial Public Class frm_Top
 
         Else
             Dim i_Row As Integer
-            Dim i_Coulumn As Integer
+            Dim i_Column As Integer
             Dim s_Datawork As String
             Dim s_DoubleQuotation As String
             Dim s_Str As New StringBuilder
@@ -162,44 +162,44 @@ Partial Public Class frm_Top
             For i_Row = 0 To dgv_CSVFile.Rows.Count - 1
                 ' The loop stops at Count - 2, so the last column is never written. With 10
                 ' columns, that means columns 0 to 8.
-                For i_Coulumn = 0 To dgv_CSVFile.Columns.Count - 2
+                For i_Column = 0 To dgv_CSVFile.Columns.Count - 2
                     ' Case order matters here. Column 0 gets no leading comma. Column 5 has its
                     ' newlines turned into \| so each record stays on one line. The Count - 2 case
                     ' ends the record with CRLF. Count - 2 is evaluated at run time; if it
                     ' equalled 0 or 5, the earlier case would win and the record would get no line
                     ' break.
-                    Select Case i_Coulumn
+                    Select Case i_Column
                         Case Pstrc_Plotrows.int_ProjectName  'カンマ区切りが無いので0時と5時で分けています
                             'カンマが含まれていればダブルクォーテーションで囲む
-                            s_Datawork = dgv_CSVFile.Rows(i_Row).Cells(i_Coulumn).Value
+                            s_Datawork = dgv_CSVFile.Rows(i_Row).Cells(i_Column).Value
                             If 0 <= s_Datawork.IndexOf(",") Then
                                 s_Datawork = s_DoubleQuotation & s_Datawork & s_DoubleQuotation
                             End If
                             s_Str.Append(s_Datawork)
                         Case Pstrc_Plotrows.int_Detail  'がっちゃんこ情報なのでカンマ区切り無し
-                            s_Datawork = dgv_CSVFile.Rows(i_Row).Cells(i_Coulumn).Value
+                            s_Datawork = dgv_CSVFile.Rows(i_Row).Cells(i_Column).Value
                             If 0 <= s_Datawork.IndexOf(",") Then
                                 s_Datawork = s_DoubleQuotation & s_Datawork & s_DoubleQuotation
                                 'タイトル部分の改行コードはCSVから読み込めないため、テキスト変換
                                 s_Str.Append("," & s_Datawork.Replace(Environment.NewLine, "\|"))
                             Else
                                 'タイトル部分の改行コードはCSVから読み込めないため、テキスト変換
-                                s_Str.Append("," & dgv_CSVFile.Rows(i_Row).Cells(i_Coulumn).Value.ToString.Replace(Environment.NewLine, "\|"))
+                                s_Str.Append("," & dgv_CSVFile.Rows(i_Row).Cells(i_Column).Value.ToString.Replace(Environment.NewLine, "\|"))
                             End If
                         Case dgv_CSVFile.Columns.Count - 2 '任意用を4つあえているため
-                            s_Datawork = dgv_CSVFile.Rows(i_Row).Cells(i_Coulumn).Value
+                            s_Datawork = dgv_CSVFile.Rows(i_Row).Cells(i_Column).Value
                             If 0 <= s_Datawork.IndexOf(",") Then
                                 s_Datawork = s_DoubleQuotation & s_Datawork & s_DoubleQuotation
                             End If
                             '１度データセットしたのち、改行付与し、改行せず再度データセットすることで最終列のみ改行を実現
                             s_Str.Append("," & s_Datawork & vbCrLf)
                         Case Else 'それ以外
-                            s_Datawork = dgv_CSVFile.Rows(i_Row).Cells(i_Coulumn).Value
+                            s_Datawork = dgv_CSVFile.Rows(i_Row).Cells(i_Column).Value
                             If 0 <= s_Datawork.IndexOf(",") Then
                                 'カンマがあるので、ダブルクオーテーション付与
                                 s_Str.Append("," & s_DoubleQuotation & s_Datawork & s_DoubleQuotation)
                             Else
-                                s_Str.Append("," & dgv_CSVFile.Rows(i_Row).Cells(i_Coulumn).Value)
+                                s_Str.Append("," & dgv_CSVFile.Rows(i_Row).Cells(i_Column).Value)
                             End If
                     End Select
                 Next
@@ -219,7 +219,7 @@ Partial Public Class frm_Top
     ''' <remarks></remarks>
     Private Sub IdeaFileSave(ByVal str_FileName As String)
         Dim Idea As String
-        Dim Count As String
+        Dim Detail As String
 
         ' Opening the writer truncates the file even when the list is empty, so an empty list
         ' leaves an empty Idea.csv.
@@ -230,16 +230,16 @@ Partial Public Class frm_Top
         For i_Cnt As Integer = 0 To list_Idea_Idea.Items.Count - 1
             Idea = list_Idea_Idea.Items(i_Cnt).SubItems(0).Text
             ' Every item needs sub-item 1 here, or this line throws.
-            Count = list_Idea_Idea.Items(i_Cnt).SubItems(1).Text
+            Detail = list_Idea_Idea.Items(i_Cnt).SubItems(1).Text
             '文字列にカンマが含まれていればダブルクォーテーションで囲む
             If 0 <= Idea.IndexOf(",") Then
                 Idea = DoubleQuotation & Idea & DoubleQuotation
             End If
-            If 0 <= Count.IndexOf(",") Then
-                Count = DoubleQuotation & Count & DoubleQuotation
+            If 0 <= Detail.IndexOf(",") Then
+                Detail = DoubleQuotation & Detail & DoubleQuotation
             End If
             '改行文字を\|に変換して1行書き込み
-            objSw.WriteLine(Idea & "," & Count.Replace(Environment.NewLine, "\|"))
+            objSw.WriteLine(Idea & "," & Detail.Replace(Environment.NewLine, "\|"))
         Next
 
         'ファイルクローズ
@@ -349,14 +349,14 @@ Partial Public Class frm_Top
 
         For i_FirstLoop As Integer = 0 To i_Rows - 1
 
-            Dim s_Treename_Nothing As String
+            Dim s_Treename_First As String
             Dim s_Treename_S As String
             Dim s_Treename_SS As String
 
-            s_Treename_Nothing = tv_Plot_Outline.Nodes(0).Nodes(i_FirstLoop).Text
+            s_Treename_First = tv_Plot_Outline.Nodes(0).Nodes(i_FirstLoop).Text
             '第一ループ1階層の処理終了
             For i_FirstFindLoop As Integer = 0 To dgv_CSVFile.RowCount - 1
-                If dgv_CSVFile(Pstrc_Plotrows.int_Title, i_FirstFindLoop).Value = s_Treename_Nothing Then
+                If dgv_CSVFile(Pstrc_Plotrows.int_Title, i_FirstFindLoop).Value = s_Treename_First Then
                     dgv_CSVFile(Pstrc_Plotrows.int_Shou, i_FirstFindLoop).Value = i_FirstLoop
                     dgv_CSVFile(Pstrc_Plotrows.int_Setsu, i_FirstFindLoop).Value = ""
                     dgv_CSVFile(Pstrc_Plotrows.int_Kou, i_FirstFindLoop).Value = ""
@@ -449,7 +449,7 @@ Partial Public Class frm_Top
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub Form1_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+    Private Sub frm_Top_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         '最小化ボタンでタスクバーを消す
         If chk_Setting_MinTask.Checked Then
             ' Applies only when the tray setting is on. A minimized window then has no taskbar
@@ -636,7 +636,7 @@ Partial Public Class frm_Top
 
                 '作業変数
                 Dim i_SourceLevel As Integer
-                Dim i_SourceTotal_Chiled As Integer
+                Dim i_SourceTotal_Child As Integer
                 Dim i_Tmp_Loop1 As Integer
 
                 'ドロップされたデータを取得
@@ -668,9 +668,9 @@ Partial Public Class frm_Top
                     If node_Source.GetNodeCount(False) <> 0 Then
                         'Level2以上の時
                         i_SourceLevel = 2
-                        i_SourceTotal_Chiled = node_Source.GetNodeCount(False)
+                        i_SourceTotal_Child = node_Source.GetNodeCount(False)
 
-                        For i_Tmp_Loop1 = 0 To i_SourceTotal_Chiled - 1
+                        For i_Tmp_Loop1 = 0 To i_SourceTotal_Child - 1
                             If node_Source.Nodes(i_Tmp_Loop1).GetNodeCount(False) <> 0 Then
                                 'Level3
                                 i_SourceLevel = 3

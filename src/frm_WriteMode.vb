@@ -96,9 +96,9 @@ Public Class frm_WriteMode
 
                 int_Outline02 = frm_Top.tv_Plot_Outline.Nodes(0).Nodes(i_Node).Nodes(i_SubNode).GetNodeCount(False)
 
-                For h_SubSubNode As Integer = 0 To int_Outline02 - 1
+                For i_SubSubNode As Integer = 0 To int_Outline02 - 1
 
-                    SubSubNode_Text = frm_Top.tv_Plot_Outline.Nodes(0).Nodes(i_Node).Nodes(i_SubNode).Nodes(h_SubSubNode).Text
+                    SubSubNode_Text = frm_Top.tv_Plot_Outline.Nodes(0).Nodes(i_Node).Nodes(i_SubNode).Nodes(i_SubSubNode).Text
                     Me.list_Outline.Items.Add("　　　　　　　　" & SubSubNode_Text)
 
                 Next

@@ -324,7 +324,7 @@ Module mdl_CodeChange
 		Dim judgeResult As Integer
 		Dim JudgeSize As Long = JUDGESIZEMAX - 1
 		Dim Uni_Flag As Boolean
-		Const numbers As String = "ABCDEFGHIJKLMNOPQRSTUVWXYZabcdefghijklmnopqrstuvwxyz0123456789+/"
+		Const strBase64 As String = "ABCDEFGHIJKLMNOPQRSTUVWXYZabcdefghijklmnopqrstuvwxyz0123456789+/"
 
 		If JudgeSize > UBound(bytCode) Then JudgeSize = UBound(bytCode)
 		intUni = 0
@@ -342,7 +342,7 @@ Module mdl_CodeChange
 				ElseIf intUni >= 4 And intChrBit < 6 Then
 					' The last base64 character must leave its spare bits zero. InStr minus 1 is
 					' its 6-bit value, masked with intChrSearch.
-					If (InStr(numbers, Chr(bytCode(i - 1))) - 1 And intChrSearch) = 0 Then
+					If (InStr(strBase64, Chr(bytCode(i - 1))) - 1 And intChrSearch) = 0 Then
 						intUni = intUni + 1
 						intError = intError + intUni * Multi_ByteWeight
 					End If
@@ -352,7 +352,7 @@ Module mdl_CodeChange
 				Uni_Flag = False
 
 			ElseIf Uni_Flag = True Then
-				If InStr(numbers, Chr(bytCode(i))) > 0 Then
+				If InStr(strBase64, Chr(bytCode(i))) > 0 Then
 					' intChrBit is how many bits spill past whole bytes, counting this character.
 					' Example: intUni = 3 gives 18 bits, intChrReset = 2, intChrBit = 2,
 					' intChrSearch = 3.
