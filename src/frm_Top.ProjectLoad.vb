@@ -376,7 +376,7 @@ Partial Public Class frm_Top
 
             dgv_CSVFile.Sort(dgv_SyouSetsuKouSort, System.ComponentModel.ListSortDirection.Ascending)
 
-            'リストボックスにデータセット
+            'ツリービューにデータセット
             For i = 0 To dgv_CSVFile.RowCount - 1
                 If dgv_CSVFile.Item(Pstrc_Plotrows.int_ProjectName, i).Value <> "" Then
                     tv_Plot_Outline.Nodes.Add(dgv_CSVFile.Item(Pstrc_Plotrows.int_Title, i).Value)

@@ -18,7 +18,7 @@ Partial Public Class frm_Top
         '初期フォーカス設定
         Me.ActiveControl = tab_Plot
 
-        '届け出字数再集計
+        '伏線数再集計
         If chk_Setting_Count.Checked Then
             ' Recounts after clearing so the heading matches the grid.
             gb_Plot_Fukusen.Text = Plot_FukusenCount(FukusenKaishuCount())
@@ -38,7 +38,7 @@ Partial Public Class frm_Top
             ' save), 4 title, 5 detail, 6 set-up flag, 7 resolved flag, 8 and 9 blank.
             dgv_CSVFile.Rows.Add("", "", "", "", str_Title, str_Detail, 0, 0, "", "")
 
-            '届け出字数再集計
+            '伏線数再集計
             If chk_Setting_Count.Checked Then
                 ' The heading is recounted only when the count setting is on. Otherwise it keeps
                 ' its current text.
@@ -52,7 +52,7 @@ Partial Public Class frm_Top
 
     End Sub
 
-    ''' <summary>届に出字数計算</summary>
+    ''' <summary>伏線数計算</summary>
     ''' <param name="int_Kaishu"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
@@ -160,8 +160,8 @@ Partial Public Class frm_Top
 
             'データGridViewからCSVデータに変換
             For i_Row = 0 To dgv_CSVFile.Rows.Count - 1
-                ' The loop stops at Count - 2, so the last column is never written. With 10
-                ' columns, that means columns 0 to 8.
+                ' The loop stops at Count - 2, so the last column is never written. With 11
+                ' columns, that means columns 0 to 9; the sort key in column 10 is not saved.
                 For i_Column = 0 To dgv_CSVFile.Columns.Count - 2
                     ' Case order matters here. Column 0 gets no leading comma. Column 5 has its
                     ' newlines turned into \| so each record stays on one line. The Count - 2 case
@@ -180,10 +180,10 @@ Partial Public Class frm_Top
                             s_Datawork = dgv_CSVFile.Rows(i_Row).Cells(i_Column).Value
                             If 0 <= s_Datawork.IndexOf(",") Then
                                 s_Datawork = s_DoubleQuotation & s_Datawork & s_DoubleQuotation
-                                'タイトル部分の改行コードはCSVから読み込めないため、テキスト変換
+                                '詳細部分の改行コードはCSVから読み込めないため、テキスト変換
                                 s_Str.Append("," & s_Datawork.Replace(Environment.NewLine, "\|"))
                             Else
-                                'タイトル部分の改行コードはCSVから読み込めないため、テキスト変換
+                                '詳細部分の改行コードはCSVから読み込めないため、テキスト変換
                                 s_Str.Append("," & dgv_CSVFile.Rows(i_Row).Cells(i_Column).Value.ToString.Replace(Environment.NewLine, "\|"))
                             End If
                         Case dgv_CSVFile.Columns.Count - 2 '任意用を4つあえているため

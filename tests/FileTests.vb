@@ -1,7 +1,7 @@
 Imports System.Text
 Imports ぷろっとプロット.My
 
-''' <summary>Job 2 (encodings), job 3's idea file and job 15 (cls_Sort).</summary>
+''' <summary>Encodings, the idea file and cls_Sort.</summary>
 Public Class FileTests
 
     <Theory>

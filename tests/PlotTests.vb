@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports ぷろっとプロット.My
 
-''' <summary>The jobs that rest on a loaded project, through the main form's own handlers.</summary>
+''' <summary>What rests on a loaded project, through the main form's own handlers.</summary>
 Public Class PlotTests
 
     <Fact>

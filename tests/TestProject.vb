@@ -9,7 +9,7 @@ Imports ぷろっとプロット.My
 ''' </summary>
 Friend Module TestProject
 
-    ''' <summary>The outline of the issue report: 出会い sets up 鍵の秘密 and 別れ resolves it.</summary>
+    ''' <summary>A small outline: 出会い sets up 鍵の秘密 and 別れ resolves it.</summary>
     Friend Const PlotCsv As String =
         "テスト物語,,,,テスト物語,,0,0,," & vbLf &
         ",0,,,第一章,始まりの章,0,0,," & vbLf &
