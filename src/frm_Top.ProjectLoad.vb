@@ -67,6 +67,8 @@ Partial Public Class frm_Top
 
                         'フォームクリア
                         tv_Plot_Outline.Nodes.Clear()
+                        ' Mono's Clear leaves the removed node selected; .NET selects nothing.
+                        tv_Plot_Outline.SelectedNode = Nothing
                         dgv_CSVFile.Rows.Clear()
                         list_Idea_Idea.Clear()
                         txt_Idea_Title.Text = ""
@@ -93,6 +95,7 @@ Partial Public Class frm_Top
 
                             'フォームクリア
                             tv_Plot_Outline.Nodes.Clear()
+                            tv_Plot_Outline.SelectedNode = Nothing
                             dgv_CSVFile.Rows.Clear()
                             list_Idea_Idea.Clear()
                             txt_Idea_Title.Text = ""
@@ -176,6 +179,7 @@ Partial Public Class frm_Top
                 ' written to the grid before that, so scenes added since the last save keep theirs.
                 SaveTreeViewLayout()
                 tv_Plot_Outline.Nodes.Clear()
+                tv_Plot_Outline.SelectedNode = Nothing
                 FormLoad()
             End If
         Catch ex As Exception

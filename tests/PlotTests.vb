@@ -273,7 +273,8 @@ Public Class PlotTests
 
     <Fact>
     Public Sub CancellingTheFolderDialogKeepsTheOutlineWithUnsavedScenes()
-        Dim form As frm_Top = Open(NewFolder())
+        Dim folder As String = NewFolder()
+        Dim form As frm_Top = Open(folder)
         Using New Answers()
             Click(form, "menu_Save_Click")
         End Using
@@ -288,6 +289,16 @@ Public Class PlotTests
         End Using
 
         Assert.Equal("テスト物語(第一章(出会い,再会),第二章(別れ))", Outline(form.tv_Plot_Outline.Nodes))
+
+        Using answers As New Answers(DialogResult.No, "Ghost")
+            Click(form, "btn_Plot_Add_Click")
+            Assert.Equal({"エラー"}, answers.Captions)
+        End Using
+        Assert.Null(Row(form, "Ghost"))
+        Using New Answers()
+            Click(form, "menu_Save_Click")
+        End Using
+        Assert.Equal("テスト物語(第一章(出会い,再会),第二章(別れ))", Outline(Open(folder).tv_Plot_Outline.Nodes))
     End Sub
 
     <Fact>
